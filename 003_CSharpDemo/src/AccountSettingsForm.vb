@@ -1,0 +1,137 @@
+Public Class AccountSettingsForm
+    Private _mainForm As MainForm
+
+    Friend Sub New(ByVal mainForm As MainForm)
+
+        ' This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        ' Add any initialization after the InitializeComponent() call.
+        Me._mainForm = mainForm
+
+        ' While the control is initialized, the account fields are locked; only the NAT group
+        ' stays editable.
+        UpdateControls()
+
+        TbUserID.Text = My.Settings.Default.UserID
+        TbLoginID.Text = My.Settings.Default.LoginID
+        TbPassword.Text = My.Settings.Default.Password
+        TbSIPProxy.Text = My.Settings.Default.SIPProxy
+        TbDisplayName.Text = My.Settings.Default.DisplayName
+        TbOutboundProxy.Text = My.Settings.Default.OutboundProxy
+        TbRealm.Text = My.Settings.Default.Realm
+        TbListenIP.Text = My.Settings.Default.ListenIP
+        TbListenPort.Text = My.Settings.Default.ListenPort
+        ' Index 0 is UDP and 1 is TCP, in the order of the designer's item list.
+        CbTransportType.SelectedIndex = My.Settings.Default.TransportType
+        ChkAutoRegister.Checked = My.Settings.Default.AutoRegister
+        TbNatServer.Text = My.Settings.Default.NatServer
+        TbNatPort.Text = My.Settings.Default.NatPort
+        TbNatUsername.Text = My.Settings.Default.NatUsername
+        TbNatPassword.Text = My.Settings.Default.NatPassword
+        ' Assigning the index raises CbNatType_SelectedIndexChanged, which sets whether the NAT
+        ' credential boxes are enabled.
+        CbNatType.SelectedIndex = My.Settings.Default.NatType
+        ChkICE.Checked = My.Settings.Default.ICE
+    End Sub
+
+    Private Sub UpdateControls()
+        Dim isEnabled As Boolean = CSharpDemo.MainForm.Default.AxSIPClientCtl.IsInitialized
+
+        TbUserID.Enabled = Not isEnabled
+        TbLoginID.Enabled = Not isEnabled
+        TbPassword.Enabled = Not isEnabled
+        TbSIPProxy.Enabled = Not isEnabled
+        TbOutboundProxy.Enabled = Not isEnabled
+        TbRealm.Enabled = Not isEnabled
+        TbDisplayName.Enabled = Not isEnabled
+        TbListenIP.Enabled = Not isEnabled
+        TbListenPort.Enabled = Not isEnabled
+        CbTransportType.Enabled = Not isEnabled
+        ChkAutoRegister.Enabled = Not isEnabled
+    End Sub
+
+    Friend Shared Sub ApplyNATSettings(ByVal mainForm As MainForm)
+        ' Index 0 is STUN; any other value is treated as TURN.
+        If My.Settings.Default.NatType = 0 Then
+
+            ' 3478 is used when the port setting is empty; a non-numeric value makes
+            ' Convert.ToInt32 throw FormatException.
+            Dim natPort As Integer = 3478
+            If My.Settings.Default.NatPort.Length > 0 Then
+                natPort = Convert.ToInt32(My.Settings.Default.NatPort)
+            End If
+
+            Dim natServer As String = My.Settings.Default.NatServer
+            ' An empty server name turns STUN off instead of enabling it.
+            If natServer.Length > 0 Then
+                CSharpDemo.MainForm.Default.AxSIPClientCtl.EnableSTUN(natServer, natPort)
+                mainForm.SetStatus("Obtaining STUN binding...", natServer)
+            Else
+                CSharpDemo.MainForm.Default.AxSIPClientCtl.DisableSTUN()
+                mainForm.SetStatus("STUN disabled")
+            End If
+        Else
+
+            Dim natPort As Integer = 3478
+            If My.Settings.Default.NatPort.Length > 0 Then
+                natPort = Convert.ToInt32(My.Settings.Default.NatPort)
+            End If
+
+            Dim turnIP As String = My.Settings.Default.NatServer
+            If turnIP.Length > 0 Then
+                CSharpDemo.MainForm.Default.AxSIPClientCtl.EnableTURN(turnIP, natPort, My.Settings.Default.NatUsername, My.Settings.Default.NatPassword)
+                mainForm.SetStatus("TURN enabled", turnIP)
+            Else
+                CSharpDemo.MainForm.Default.AxSIPClientCtl.DisableTURN()
+                mainForm.SetStatus("TURN disabled")
+            End If
+        End If
+    End Sub
+
+
+    Public Sub CbNatType_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        ' Only TURN takes a username and password.
+        If CbNatType.SelectedItem.ToString() = "STUN" Then
+            TbNatUsername.Enabled = False
+            TbNatPassword.Enabled = False
+        Else
+            TbNatUsername.Enabled = True
+            TbNatPassword.Enabled = True
+        End If
+    End Sub
+
+    Public Sub BtnOK_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            ' Save changes
+            My.Settings.Default.NatServer = TbNatServer.Text
+            My.Settings.Default.NatPort = TbNatPort.Text
+            My.Settings.Default.NatUsername = TbNatUsername.Text
+            My.Settings.Default.NatPassword = TbNatPassword.Text
+            My.Settings.Default.NatType = CbNatType.SelectedIndex
+            My.Settings.Default.ICE = ChkICE.Checked
+            ' The NAT values must be stored before this call, because ApplyNATSettings reads
+            ' My.Settings, not the text boxes.
+            ApplyNATSettings(Me._mainForm)
+
+            ' No reason to do this since it does not get applied until the control is initialized.
+            My.Settings.Default.LoginID = TbLoginID.Text
+            My.Settings.Default.UserID = TbUserID.Text
+            My.Settings.Default.Password = TbPassword.Text
+            My.Settings.Default.SIPProxy = TbSIPProxy.Text
+            My.Settings.Default.OutboundProxy = TbOutboundProxy.Text
+            My.Settings.Default.DisplayName = TbDisplayName.Text
+
+            My.Settings.Default.ListenIP = TbListenIP.Text
+            My.Settings.Default.ListenPort = TbListenPort.Text
+            My.Settings.Default.TransportType = CbTransportType.SelectedIndex
+            My.Settings.Default.AutoRegister = ChkAutoRegister.Checked
+        Catch ex As Exception
+            ' Any exception, such as a non-numeric port, skips the assignments after it, so later
+            ' fields stay unsaved; the dialog still closes with OK.
+            Me._mainForm.ReportError(ex)
+        End Try
+    End Sub
+
+
+End Class
