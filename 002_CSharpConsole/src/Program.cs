@@ -91,5 +91,91 @@ namespace CSharpConsole
             clientCtl.PhoneLine = nLine;
             clientCtl.Disconnect();
         }
+
+        /// <summary>
+        /// Creates the control, wires its events and runs the commands PrintHelp lists until q.
+        /// The optional argument is the port to listen on (5060 when none).
+        /// </summary>
+        static void Main(string[] args)
+        {
+            clientCtl = new SIPClientCtl();
+            if (args.Length > 0)
+                clientCtl.UDPPort = int.Parse(args[0]);
+
+            clientCtl.OnRegistrationSuccess += new _ISIPClientCtlEvents_OnRegistrationSuccessEventHandler(clientCtl_OnRegistrationSuccess);
+            clientCtl.OnRegistrationFailure += new _ISIPClientCtlEvents_OnRegistrationFailureEventHandler(clientCtl_OnRegistrationFailure);
+            clientCtl.OnUnregistration += new _ISIPClientCtlEvents_OnUnregistrationEventHandler(clientCtl_OnUnregistration);
+            clientCtl.OnConnectingLine += new _ISIPClientCtlEvents_OnConnectingLineEventHandler(clientCtl_OnConnectingLine);
+            clientCtl.OnConnected += new _ISIPClientCtlEvents_OnConnectedEventHandler(clientCtl_OnConnected);
+            clientCtl.OnTerminatedLine += new _ISIPClientCtlEvents_OnTerminatedLineEventHandler(clientCtl_OnTerminatedLine);
+            clientCtl.OnPlayfileStop += new _ISIPClientCtlEvents_OnPlayfileStopEventHandler(clientCtl_OnPlayfileStop);
+
+            PrintHelp();
+            string command;
+            while ((command = Console.ReadLine()) != null && command != "q")
+            {
+                try
+                {
+                    switch (command)
+                    {
+                        case "u":
+                            Console.Write("Username: ");
+                            clientCtl.UserID = Console.ReadLine();
+                            break;
+                        case "p":
+                            Console.Write("Password: ");
+                            clientCtl.Password = Console.ReadLine();
+                            break;
+                        case "d":
+                            Console.Write("Registration proxy: ");
+                            clientCtl.RegistrationProxy = Console.ReadLine();
+                            break;
+                        case "i":
+                            clientCtl.Initialize("0.0.0.0");
+                            Console.WriteLine("Initialized");
+                            break;
+                        case "s":
+                            clientCtl.Shutdown();
+                            Console.WriteLine("Shut down");
+                            break;
+                        case "r":
+                            clientCtl.Register();
+                            break;
+                        case "U":
+                            clientCtl.UnRegister();
+                            break;
+                        case "a":
+                            Console.Write("Phone line: ");
+                            clientCtl.PhoneLine = int.Parse(Console.ReadLine());
+                            break;
+                        case "c":
+                            Console.Write("SIP URI: ");
+                            clientCtl.Connect(Console.ReadLine());
+                            break;
+                        case "H":
+                            clientCtl.Disconnect();
+                            break;
+                        case "l":
+                            for (int line = 0; line < clientCtl.MaxPhoneLines; line++)
+                            {
+                                CallState state = clientCtl.get_CallState(line);
+                                if (state != CallState.Lcs_Free)
+                                    Console.WriteLine("line#{0} {1} {2}", line, state, clientCtl.get_RemoteURI(line));
+                            }
+                            break;
+                        case "h":
+                            PrintHelp();
+                            break;
+                    }
+                }
+                catch (Exception ex)
+                {
+                    Console.WriteLine("Error: " + ex.Message);
+                }
+            }
+
+            if (clientCtl.IsInitialized)
+                clientCtl.Shutdown();
+        }
     }
 }

@@ -112,7 +112,8 @@ namespace SIPActiveXLib
                                 // The runtime wrapper must not be used after ReleaseComObject. The
                                 // field is nulled next so that the next add runs Init again
                                 // instead of touching the released object.
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 // Nulled only after the release, so every later add builds a new
                                 // connection point through Init.
                                 m_ConnectionPoint = null;
@@ -172,7 +173,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -222,7 +224,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -272,7 +275,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -322,7 +326,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -372,7 +377,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -422,7 +428,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -472,7 +479,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -522,7 +530,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -572,7 +581,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -622,7 +632,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -672,7 +683,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -722,7 +734,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -772,7 +785,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -822,7 +836,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -872,7 +887,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -922,7 +938,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -972,7 +989,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1022,7 +1040,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1072,7 +1091,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1122,7 +1142,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1172,7 +1193,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1222,7 +1244,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1272,7 +1295,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
@@ -1322,7 +1346,8 @@ namespace SIPActiveXLib
                             m_ConnectionPoint.Unadvise(helper.m_dwCookie);
                             if (nCount <= 1)
                             {
-                                Marshal.ReleaseComObject(m_ConnectionPoint);
+                                if (Marshal.IsComObject(m_ConnectionPoint))
+                                    Marshal.ReleaseComObject(m_ConnectionPoint);
                                 m_ConnectionPoint = null;
                                 m_aEventSinkHelpers = null;
                             }
