@@ -17,7 +17,7 @@ using System.Threading;
 
 namespace SIPActiveXLib
 {
-    [ClassInterface(ClassInterfaceType.None), ComSourceInterfaces(typeof(_ISIPClientCtlEvents))]
+    [Guid("BFDF5338-8D9B-4D4C-A14E-8956E6848406"), ClassInterface(ClassInterfaceType.None), ComSourceInterfaces(typeof(_ISIPClientCtlEvents))]
     public partial class SIPClientCtlClass : ISIPClientCtl, SIPClientCtl, IConnectionPointContainer
     {
         /// <summary>How long a request waits for its final response (no answer: 408).</summary>
