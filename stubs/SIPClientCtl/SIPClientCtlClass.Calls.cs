@@ -235,27 +235,32 @@ namespace SIPActiveXLib
         {
             lock (sync)
             {
-                Line line = Selected("call", CallState.Lcs_Waiting, CallState.Lcs_Ringing, CallState.Lcs_Connected, CallState.Lcs_Hold, CallState.Lcs_RemoteHold, CallState.Lcs_InConference);
-                int n = PhoneLine;
-                if (line.State == CallState.Lcs_Ringing)
-                {
-                    SipMessage cancel = SipMessage.Request("CANCEL", line.Invite.Uri);
-                    foreach (string name in new[] { "Via", "Max-Forwards", "From", "To", "Call-ID" })
-                        cancel.Add(name, line.Invite[name]);
-                    cancel.Add("CSeq", line.Invite.CSeqNumber + " CANCEL");
-                    SendRequest(cancel, line.InviteHop, r => { });
-                    Terminate(n, 487, "Request Terminated");
-                }
-                else if (line.State == CallState.Lcs_Waiting)
-                {
-                    Send(NewResponse(line.Invite, 603, "Decline", line.LocalTag), line.InviteHop);
-                    Terminate(n, 603, "Decline");
-                }
-                else
-                {
-                    SendInDialog(line, "BYE", r => { });
-                    Terminate(n, line.ResponseCode, line.ResponseText);
-                }
+                Selected("call", CallState.Lcs_Waiting, CallState.Lcs_Ringing, CallState.Lcs_Connected, CallState.Lcs_Hold, CallState.Lcs_RemoteHold, CallState.Lcs_InConference);
+                Hangup(PhoneLine);
+            }
+        }
+
+        void Hangup(int n)
+        {
+            Line line = lines[n];
+            if (line.State == CallState.Lcs_Ringing)
+            {
+                SipMessage cancel = SipMessage.Request("CANCEL", line.Invite.Uri);
+                foreach (string name in new[] { "Via", "Max-Forwards", "From", "To", "Call-ID" })
+                    cancel.Add(name, line.Invite[name]);
+                cancel.Add("CSeq", line.Invite.CSeqNumber + " CANCEL");
+                SendRequest(cancel, line.InviteHop, r => { });
+                Terminate(n, 487, "Request Terminated");
+            }
+            else if (line.State == CallState.Lcs_Waiting)
+            {
+                Send(NewResponse(line.Invite, 603, "Decline", line.LocalTag), line.InviteHop);
+                Terminate(n, 603, "Decline");
+            }
+            else if (line.State != CallState.Lcs_Free)
+            {
+                SendInDialog(line, "BYE", r => { });
+                Terminate(n, line.ResponseCode, line.ResponseText);
             }
         }
 

@@ -90,6 +90,7 @@ namespace SIPActiveXLib
         int nextCookie;
         readonly BlockingCollection<Action> eventQueue = new BlockingCollection<Action>();
         _ISIPClientCtlEvents_EventProvider eventProvider;
+        bool silent;
 
         _ISIPClientCtlEvents_EventProvider Events
         {
@@ -101,6 +102,8 @@ namespace SIPActiveXLib
         /// </summary>
         void Raise(Action<_ISIPClientCtlEvents> call)
         {
+            if (silent)
+                return;
             _ISIPClientCtlEvents[] targets;
             lock (sinks)
                 targets = new List<_ISIPClientCtlEvents>(sinks.Values).ToArray();
@@ -234,6 +237,11 @@ namespace SIPActiveXLib
             {
                 if (!IsInitialized)
                     return;
+                // The calls end at the other side too; this side raises no events for them.
+                silent = true;
+                for (int n = 0; n < lines.Length; n++)
+                    Hangup(n);
+                silent = false;
                 IsInitialized = false;
                 DisableKeepAlive();
                 foreach (var tx in transactions.Values)
