@@ -9,6 +9,26 @@ namespace AutoAnswer
         private string _password;
         private string _registrar;
 
+        public Endpoint(string username, string password, string registrar)
+        {
+            _sipClientCtl = new SIPClientCtl();
+            _username = username;
+            _password = password;
+            _registrar = registrar;
+            _sipClientCtl.OnConnectingLine += SipClientCtl_OnConnectingLine;
+            _sipClientCtl.OnConnected += SipClientCtl_OnConnected;
+            _sipClientCtl.OnPlayfileStop += SipClientCtl_OnPlayfileStop;
+        }
+
+        /// <summary>
+        /// The port to listen on (5060 unless set); set before Initialize.
+        /// </summary>
+        public int Port
+        {
+            get { return _sipClientCtl.UDPPort; }
+            set { _sipClientCtl.UDPPort = value; }
+        }
+
         private void SipClientCtl_OnPlayfileStop(string sFromURI, int nLine)
         {
             // The control acts on its currently selected line, so select the line whose playback
@@ -42,7 +62,10 @@ namespace AutoAnswer
 
         public void Register()
         {
-            _sipClientCtl.Register();
+            // With no registrar there is nothing to register with; callers reach this endpoint
+            // directly at its address.
+            if (_registrar.Length > 0)
+                _sipClientCtl.Register();
         }
 
         public void Shutdown()

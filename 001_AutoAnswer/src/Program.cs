@@ -10,6 +10,9 @@ namespace AutoAnswer
             var password = "password";
 
             var endpoint = new Endpoint(username, password, "");
+            // The optional argument is the port to listen on.
+            if (args.Length > 0)
+                endpoint.Port = int.Parse(args[0]);
             // Initialize must run before Register.
             endpoint.Initialize();
             endpoint.Register();

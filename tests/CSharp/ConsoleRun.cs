@@ -17,16 +17,22 @@ namespace Tests
         readonly StringBuilder output = new StringBuilder();
         int seen;
 
-        public ConsoleRun(string program, string arguments = "")
+        /// <param name="terminal">Runs it in a pseudo-terminal (script), as a program that reads
+        /// keys needs: Mono's Console.ReadKey does not wait on redirected input.</param>
+        public ConsoleRun(string program, string arguments = "", bool terminal = false)
         {
             string path = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, program);
-            var start = new ProcessStartInfo("mono", "\"" + path + "\" " + arguments)
+            string command = "\"" + path + "\" " + arguments;
+            var start = new ProcessStartInfo(terminal ? "script" : "mono",
+                terminal ? "-qfc \"mono " + command.Replace("\"", "\\\"") + "\" /dev/null" : command)
             {
                 UseShellExecute = false,
                 RedirectStandardInput = true,
                 RedirectStandardOutput = true,
                 WorkingDirectory = Path.GetDirectoryName(path)
             };
+            if (terminal)
+                start.EnvironmentVariables["TERM"] = "xterm";
             process = Process.Start(start);
             process.OutputDataReceived += (s, e) =>
             {
