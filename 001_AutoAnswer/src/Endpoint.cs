@@ -9,6 +9,17 @@ namespace AutoAnswer
         private string _password;
         private string _registrar;
 
+        public Endpoint(string username, string password, string registrar)
+        {
+            _sipClientCtl = new SIPClientCtl();
+            _username = username;
+            _password = password;
+            _registrar = registrar;
+            _sipClientCtl.OnConnectingLine += SipClientCtl_OnConnectingLine;
+            _sipClientCtl.OnConnected += SipClientCtl_OnConnected;
+            _sipClientCtl.OnPlayfileStop += SipClientCtl_OnPlayfileStop;
+        }
+
         private void SipClientCtl_OnPlayfileStop(string sFromURI, int nLine)
         {
             // The control acts on its currently selected line, so select the line whose playback

@@ -587,7 +587,13 @@ namespace SIPActiveXLib
             {
                 RequireInitialized();
                 if (string.IsNullOrEmpty(RegistrationProxy))
-                    Fail("No registration proxy is set");
+                {
+                    // Nowhere to register: the registration fails, and calls still come in.
+                    RegistrationResponseCode = 0;
+                    RegistrationResponseText = LastError = "No registration proxy is set";
+                    Raise(s => s.OnRegistrationFailure());
+                    return;
+                }
                 if (registerCallId == null)
                     registerCallId = NewToken() + "@" + localHost;
                 string aor = "<sip:" + UserID + "@" + RegistrationProxy + ">";
