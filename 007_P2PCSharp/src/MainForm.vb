@@ -12,8 +12,8 @@ Public Class MainForm
         ' This runs before any Initialize, so only the local IP and port are usable at first.
         UpdateControls()
         For number As Integer = 0 To _axSIPClientCtl.LocalIPsCount - 1
-            Dim localIP As String = _axSIPClientCtl.LocalIP(number)
-            Dim networkAdapter As String = _axSIPClientCtl.NetworkAdapter(number)
+            Dim localIP As String = _axSIPClientCtl.get_LocalIP(number)
+            Dim networkAdapter As String = _axSIPClientCtl.get_NetworkAdapter(number)
             Me._localIP.Items.Add(String.Format("{0} / {1}", localIP, networkAdapter))
         Next
         ' This assumes the control reports at least one local address to select.
@@ -72,7 +72,7 @@ Public Class MainForm
         Me._remoteURI.Text = String.Empty
     End Sub
 
-    Private Sub SetStatus(message As String, remoteURI As String)
+    Friend Sub SetStatus(message As String, remoteURI As String)
         Me._status.Text = message
         Me._remoteURI.Text = remoteURI
     End Sub
@@ -138,7 +138,7 @@ Public Class MainForm
             Me._btnHold.Enabled = True
             Me._btnTransfer.Enabled = True
             Dim lineNo As Integer = Me._incomingCalls.SelectedIndices(0)
-            Dim cs As CallState = _axSIPClientCtl.CallState(lineNo)
+            Dim cs As CallState = _axSIPClientCtl.get_CallState(lineNo)
             If cs = CallState.CP_IDLE Then
                 Me._btnDial.Enabled = True
                 Me._btnHangup.Enabled = False
@@ -194,7 +194,7 @@ Public Class MainForm
                 _axSIPClientCtl.MaxPhoneLines = 8
                 ' The combo was filled in the control's LocalIP order, so the selected index picks
                 ' the same address.
-                Dim localIP As String = _axSIPClientCtl.LocalIP(_localIP.SelectedIndex)
+                Dim localIP As String = _axSIPClientCtl.get_LocalIP(_localIP.SelectedIndex)
                 ' An empty port box keeps 5060 and leaves the proxy as the bare local IP. Port
                 ' text "5070" makes the proxy the local IP followed by ":5070", with UDPPort 5070.
                 ' Non-numeric text throws before anything is set on the control, and the catch
@@ -422,8 +422,8 @@ Public Class MainForm
         ' it uses the SIP URI box.
         If Me._incomingCalls.SelectedIndices.Count > 0 Then
             Dim lineNo As Integer = Me._incomingCalls.SelectedIndices(0)
-            If _axSIPClientCtl.CallState(lineNo) <> CallState.CP_IDLE Then
-                Dim remoteURI As String = _axSIPClientCtl.RemoteURI(lineNo)
+            If _axSIPClientCtl.get_CallState(lineNo) <> CallState.CP_IDLE Then
+                Dim remoteURI As String = _axSIPClientCtl.get_RemoteURI(lineNo)
                 ShowPagerForm(False, remoteURI)
             Else
                 Dim remoteURI As String = GetSipUri()
@@ -473,7 +473,7 @@ Public Class MainForm
     ''' set without calling the control.
     ''' </summary>
     Public Sub LvIncomingCalls_ItemChecked(sender As Object, e As ItemCheckedEventArgs)
-        Dim cs As CallState = _axSIPClientCtl.CallState(e.Item.Index)
+        Dim cs As CallState = _axSIPClientCtl.get_CallState(e.Item.Index)
         If e.Item.Checked AndAlso (cs = CallState.CP_CONNECTED OrElse cs = CallState.CP_HOLD OrElse cs = CallState.CP_NA_HOLD) Then
             _axSIPClientCtl.ConferenceJoin()
         ElseIf Not e.Item.Checked AndAlso cs = CallState.CP_CONFERENCE Then
