@@ -475,8 +475,10 @@ Public Class MainForm
     Public Sub LvIncomingCalls_ItemChecked(sender As Object, e As ItemCheckedEventArgs)
         Dim cs As CallState = _axSIPClientCtl.get_CallState(e.Item.Index)
         If e.Item.Checked AndAlso (cs = CallState.CP_CONNECTED OrElse cs = CallState.CP_HOLD OrElse cs = CallState.CP_NA_HOLD) Then
+            _axSIPClientCtl.PhoneLine = e.Item.Index
             _axSIPClientCtl.ConferenceJoin()
         ElseIf Not e.Item.Checked AndAlso cs = CallState.CP_CONFERENCE Then
+            _axSIPClientCtl.PhoneLine = e.Item.Index
             _axSIPClientCtl.ConferenceRemove()
         End If
     End Sub
