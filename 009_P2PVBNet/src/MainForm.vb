@@ -29,8 +29,8 @@ Public Class MainForm
         ' CbLocalIP.SelectedIndex back through LocalIP. With no adapters the list stays empty, and
         ' selecting index 0 below throws.
         For i As Integer = 0 To localIpsCount - 1
-            localIP = AxSIPClientCtl.LocalIP(i)
-            newtorkAdapter = AxSIPClientCtl.NetworkAdapter(i)
+            localIP = AxSIPClientCtl.get_LocalIP(i)
+            newtorkAdapter = AxSIPClientCtl.get_NetworkAdapter(i)
             CbLocalIP.Items.Add(String.Format("{0} / {1}", localIP, newtorkAdapter))
         Next
 
@@ -124,7 +124,7 @@ Public Class MainForm
     End Sub
 
     REM set status global message and remoteURI (line status also cleared)
-    Private Sub SetStatus(ByVal message As String, ByVal remoteURI As String)
+    Friend Sub SetStatus(ByVal message As String, ByVal remoteURI As String)
         TsslStatus.Text = message
         TsslRemoteURI.Text = remoteURI
     End Sub
@@ -221,7 +221,7 @@ Public Class MainForm
             ' MultiSelect is off, so at most one index is selected.
             lineNo = LvIncomingCalls.SelectedIndices(0)
             ' The state comes from the SDK, not from the row's status text.
-            state = AxSIPClientCtl.CallState(lineNo)
+            state = AxSIPClientCtl.get_CallState(lineNo)
 
             If state = CallState.CALLSTATE_FREE Then
                 BtnDial.Enabled = True
@@ -290,7 +290,7 @@ Public Class MainForm
                 Dim registrationProxy As String
 
                 REM Set local IP in codebehind (we can't do this in UI designer)
-                localIP = AxSIPClientCtl.LocalIP(CbLocalIP.SelectedIndex)
+                localIP = AxSIPClientCtl.get_LocalIP(CbLocalIP.SelectedIndex)
 
                 REM Set default listen port
                 listenPort = 5060
@@ -547,7 +547,7 @@ Public Class MainForm
             Dim lineNo As Integer
             Dim state As CallState
             lineNo = LvIncomingCalls.SelectedIndices(0)
-            state = AxSIPClientCtl.CallState(lineNo)
+            state = AxSIPClientCtl.get_CallState(lineNo)
             ' A free line messages the typed URI. A busy line messages that call's remote party.
             If state = CallState.CALLSTATE_FREE Then
                 Dim sipUri As String
@@ -555,7 +555,7 @@ Public Class MainForm
                 ShowPagerForm(True, sipUri)
             Else
                 Dim remoteURI As String
-                remoteURI = AxSIPClientCtl.RemoteURI(lineNo)
+                remoteURI = AxSIPClientCtl.get_RemoteURI(lineNo)
                 ShowPagerForm(False, remoteURI)
             End If
         Else
@@ -616,7 +616,7 @@ Public Class MainForm
 
         lineNo = e.Item.Index
         ' The row index is the line number.
-        state = AxSIPClientCtl.CallState(lineNo)
+        state = AxSIPClientCtl.get_CallState(lineNo)
 
         ' Only a talking or held line can join the conference, and only a conferenced line can be
         ' removed by unchecking it. Any other check change is reverted.
