@@ -435,10 +435,15 @@ namespace SIPActiveXLib
                 Reoffer(Selected("call to hold", CallState.Lcs_Connected, CallState.Lcs_InConference), "sendonly", CallState.Lcs_Hold);
         }
 
+        /// <summary>Resumes a call held here; a call held by the other side stays as it is.</summary>
         public void Unhold()
         {
             lock (sync)
-                Reoffer(Selected("held call", CallState.Lcs_Hold), "sendrecv", CallState.Lcs_Connected);
+            {
+                Line line = Selected("held call", CallState.Lcs_Hold, CallState.Lcs_RemoteHold);
+                if (line.State == CallState.Lcs_Hold)
+                    Reoffer(line, "sendrecv", CallState.Lcs_Connected);
+            }
         }
 
         /// <summary>A re-INVITE with the given direction; its 200 puts the line into state.</summary>
