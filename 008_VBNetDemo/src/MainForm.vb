@@ -108,7 +108,7 @@ Public Class MainForm
         Dim logEntry As String = String.Format("{0} {1} {2}:{3}{4}{5}", _
         DateTime.Now.ToLongTimeString(), header, remoteAddress, remotePort, vbCrLf, sipMessage)
 
-        TbSipLog.Text &= logEntry
+        TbSipLog.AppendText(logEntry)
         TbSipLog.SelectionStart = TbSipLog.TextLength
         TbSipLog.ScrollToCaret()
 
@@ -140,7 +140,7 @@ Public Class MainForm
 
     Private Sub UpdateCodecColumn(ByVal lineNo As Integer)
 
-        Dim codec As String = AxSIPClientCtl.NegotiatedCodecName(lineNo)
+        Dim codec As String = AxSIPClientCtl.get_NegotiatedCodecName(lineNo)
         Dim item As ListViewItem = LvIncomingCalls.Items.Item(lineNo)
         item.SubItems.Item(ChCodec.DisplayIndex).Text = codec
 
@@ -238,7 +238,7 @@ Public Class MainForm
             BtnTransfer.Enabled = True
 
             Dim lineNo As Integer = LvIncomingCalls.SelectedIndices.Item(0)
-            Dim lineState As SIPActiveXLib.CallState = AxSIPClientCtl.CallState(lineNo)
+            Dim lineState As SIPActiveXLib.CallState = AxSIPClientCtl.get_CallState(lineNo)
 
             If (lineState = SIPActiveXLib.CallState.CALLSTATE_FREE) Then
 
@@ -721,7 +721,7 @@ Public Class MainForm
     Private Sub Btn0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn0.Click
 
         Try
-            AxSIPClientCtl.SendDTMF("")
+            AxSIPClientCtl.SendDTMF("0")
         Catch ex As Exception
             ReportError(ex)
         End Try
@@ -837,7 +837,7 @@ Public Class MainForm
 
                 ' Needs a selected row; BtnTransfer is enabled only when one exists.
                 Dim selectedLineNo As Integer = LvIncomingCalls.SelectedIndices.Item(0)
-                Dim state As SIPActiveXLib.CallState = AxSIPClientCtl.CallState(selectedLineNo)
+                Dim state As SIPActiveXLib.CallState = AxSIPClientCtl.get_CallState(selectedLineNo)
 
                 If state <> SIPActiveXLib.CallState.CALLSTATE_FREE Then
                     Dim selectLineForm As SelectLineForm = New SelectLineForm(AxSIPClientCtl, selectedLineNo)
@@ -880,7 +880,7 @@ Public Class MainForm
     Private Sub LvIncomingCalls_ItemChecked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles LvIncomingCalls.ItemChecked
 
         Dim lineNo As Integer = e.Item.Index
-        Dim state As SIPActiveXLib.CallState = AxSIPClientCtl.CallState(lineNo)
+        Dim state As SIPActiveXLib.CallState = AxSIPClientCtl.get_CallState(lineNo)
 
         If e.Item.Checked And (state = SIPActiveXLib.CallState.CALLSTATE_CONNECTED Or state = SIPActiveXLib.CallState.CALLSTATE_HELD Or state = SIPActiveXLib.CallState.CALLSTATE_HELD_BY_REMOTE) Then
 
@@ -911,11 +911,11 @@ Public Class MainForm
 
             Dim lineNo As Integer = LvIncomingCalls.SelectedIndices.Item(0)
 
-            If AxSIPClientCtl.CallState(lineNo) = SIPActiveXLib.CallState.CALLSTATE_FREE Then
+            If AxSIPClientCtl.get_CallState(lineNo) = SIPActiveXLib.CallState.CALLSTATE_FREE Then
                 Dim sipUri As String = GetSipUri()
                 ShowPagerForm(True, sipUri)
             Else
-                Dim remoteURI As String = AxSIPClientCtl.RemoteURI(lineNo)
+                Dim remoteURI As String = AxSIPClientCtl.get_RemoteURI(lineNo)
                 ShowPagerForm(False, remoteURI)
             End If
 
@@ -1239,7 +1239,7 @@ Public Class MainForm
         SetLineStatus(e.nLine, "Free", String.Empty)
         ' Status shows the line's final response code and text; the row itself goes back to
         ' "Free".
-        SetStatus("Disconnected: " & CStr(AxSIPClientCtl.LineResponseCode(e.nLine)) & ": " & AxSIPClientCtl.LineResponseText(e.nLine), e.sFromURI)
+        SetStatus("Disconnected: " & CStr(AxSIPClientCtl.get_LineResponseCode(e.nLine)) & ": " & AxSIPClientCtl.get_LineResponseText(e.nLine), e.sFromURI)
         UpdateCallButtons()
     End Sub
 

@@ -24,7 +24,7 @@ Public Class SelectLineForm
 
         For i As Integer = 0 To axSIPClientCtl.MaxPhoneLines - 1
             Dim lvItem As ListViewItem = LvCallList.Items.Add(CStr(i))
-            Dim lineState As CallState = axSIPClientCtl.CallState(i)
+            Dim lineState As CallState = axSIPClientCtl.get_CallState(i)
             Dim statusText As String = lineState.ToString()
             ' Strips the enum prefix, e.g. CallState_Talking shows as Talking.
             statusText = statusText.Replace("CallState_", String.Empty)
@@ -41,7 +41,7 @@ Public Class SelectLineForm
             BtnTransfer.Enabled = False
         Else
             Dim CallState As CallState
-            CallState = SipClient.CallState(Me.DestinationLine)
+            CallState = SipClient.get_CallState(Me.DestinationLine)
             If CallState = CallState.CallState_Ringing = True Or _
                 CallState = CallState.CallState_Talking = True Or _
                 CallState = CallState.CallState_Held = True Then
