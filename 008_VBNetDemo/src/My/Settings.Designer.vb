@@ -310,6 +310,7 @@ Namespace My
             End Set
         End Property
 
+        ' Milliseconds; ApplySettings divides by 10, so 40 and 200 are the control's own counts 4 and 20.
         <Global.System.Configuration.UserScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("40")> _
         Public Property MinPrefetch() As Integer
             Get
