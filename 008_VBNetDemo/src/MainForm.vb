@@ -108,7 +108,7 @@ Public Class MainForm
         Dim logEntry As String = String.Format("{0} {1} {2}:{3}{4}{5}", _
         DateTime.Now.ToLongTimeString(), header, remoteAddress, remotePort, vbCrLf, sipMessage)
 
-        TbSipLog.AppendText(logEntry)
+        TbSipLog.Text &= logEntry
         TbSipLog.SelectionStart = TbSipLog.TextLength
         TbSipLog.ScrollToCaret()
 
