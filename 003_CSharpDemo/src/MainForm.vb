@@ -174,7 +174,7 @@ Public Class MainForm
    ''' Update codec column for a line
    ''' </summary>
    Private Sub UpdateCodecColumn(ByVal lineNo As Integer)
-      Dim codecName As String = AxSIPClientCtl.NegotiatedCodecName(lineNo)
+      Dim codecName As String = AxSIPClientCtl.get_NegotiatedCodecName(lineNo)
       Dim item As ListViewItem = LvIncomingCalls.Items(lineNo)
       Dim iSubItem As Integer = ChCodec.DisplayIndex
       item.SubItems(iSubItem).Text = codecName
@@ -251,7 +251,7 @@ Public Class MainForm
          BtnHold.Enabled = True
          BtnTransfer.Enabled = True
          Dim lineNo As Integer = LvIncomingCalls.SelectedIndices(0)
-         Dim lineState As CallState = AxSIPClientCtl.CallState(lineNo)
+         Dim lineState As CallState = AxSIPClientCtl.get_CallState(lineNo)
          ' Free shows Dial only. Waiting relabels Dial as Accept and offers Cancel. Ringing offers
          ' Cancel, and every other state offers Hang Up. BtnDial_Click branches on the text
          ' "Dial", so these labels are part of the logic.
@@ -677,7 +677,7 @@ Public Class MainForm
    ''' </summary>
    Public Sub Btn0_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
       Try
-         AxSIPClientCtl.SendDTMF("")
+         AxSIPClientCtl.SendDTMF("0")
       Catch ex As Exception
          ReportError(ex)
       End Try
@@ -779,7 +779,7 @@ Public Class MainForm
          Else
             ' Consulted transfer
             Dim lineNo As Integer = LvIncomingCalls.SelectedIndices(0)
-            Dim lineState As CallState = AxSIPClientCtl.CallState(lineNo)
+            Dim lineState As CallState = AxSIPClientCtl.get_CallState(lineNo)
 
             ' Ensure that the line is not free
             If lineState <> CallState.Lcs_Free Then
@@ -814,7 +814,7 @@ Public Class MainForm
       ' change is forced back to unchecked. PhoneLine is switched to the checked line without
       ' moving the list selection.
       Dim lineNo As Integer = e.Item.Index
-      Dim lineState As CallState = AxSIPClientCtl.CallState(lineNo)
+      Dim lineState As CallState = AxSIPClientCtl.get_CallState(lineNo)
 
       ' Allow conference state to change only if line is connected, in consultation,
       ' or on hold state
@@ -838,11 +838,11 @@ Public Class MainForm
       If LvIncomingCalls.SelectedIndices.Count > 0 Then
          Dim lineNo As Integer = LvIncomingCalls.SelectedIndices(0)
          Dim remoteURI As String
-         If AxSIPClientCtl.CallState(lineNo) = CallState.Lcs_Free Then
+         If AxSIPClientCtl.get_CallState(lineNo) = CallState.Lcs_Free Then
             remoteURI = GetSipUri()
             ShowPagerForm(True, remoteURI)
          Else
-            remoteURI = AxSIPClientCtl.RemoteURI(lineNo)
+            remoteURI = AxSIPClientCtl.get_RemoteURI(lineNo)
             ShowPagerForm(False, remoteURI)
          End If
       Else
@@ -1149,7 +1149,7 @@ Public Class MainForm
       ' The row returns to "Free" with its URI cleared. The codec column changes only when a media
       ' event refreshes it.
       SetLineStatus(e.nLine, "Free", String.Empty)
-      SetStatus("Disconnected: " & AxSIPClientCtl.LineResponseCode(e.nLine).ToString() & ": " & AxSIPClientCtl.LineResponseText(e.nLine), e.sFromURI)
+      SetStatus("Disconnected: " & AxSIPClientCtl.get_LineResponseCode(e.nLine).ToString() & ": " & AxSIPClientCtl.get_LineResponseText(e.nLine), e.sFromURI)
       UpdateCallButtons()
    End Sub
 

@@ -21,7 +21,7 @@ Public Class SelectLineForm
 
 		For lineId As Integer = 0 To AxSIPClientCtl.MaxPhoneLines - 1
 			Dim lineItem As ListViewItem = LvCallList.Items.Add(lineId.ToString())
-			Dim callState As SIPActiveXLib.CallState = AxSIPClientCtl.CallState(lineId)
+			Dim callState As SIPActiveXLib.CallState = AxSIPClientCtl.get_CallState(lineId)
 			Dim callStateItem As String = callState.ToString()
 			' Shows CallState_Connected as "Connected".
 			callStateItem = callStateItem.Replace("CallState_", String.Empty)
@@ -37,7 +37,7 @@ Public Class SelectLineForm
 	Private Sub UpdateTransferButton()
 		' Transfer is allowed only to another line that is neither Connected nor Incoming.
 		If DestinationLine <> SourceLine Then
-			Dim destinationLineState As SIPActiveXLib.CallState = AxSIPClientCtl.CallState(DestinationLine)
+			Dim destinationLineState As SIPActiveXLib.CallState = AxSIPClientCtl.get_CallState(DestinationLine)
 			If destinationLineState <> SIPActiveXLib.CallState.CallState_Connected AndAlso destinationLineState <> SIPActiveXLib.CallState.CallState_Incoming Then
 				BtnTransfer.Enabled = True
 			Else
