@@ -127,9 +127,9 @@ Namespace My
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("3600")>  _
-        Public Property RegisterExpiration() As Integer
+        Public Property RegisterExpiration() As String
             Get
-                Return CType(Me("RegisterExpiration"), Integer)
+                Return CType(Me("RegisterExpiration"), String)
             End Get
             Set
                 Me("RegisterExpiration") = value
