@@ -85,6 +85,8 @@ namespace SIPActiveXLib
         /// </summary>
         SipUri Target(string text)
         {
+            if (string.IsNullOrWhiteSpace(text))
+                Fail("No SIP URI is given");
             SipUri uri = SipUri.Parse(text);
             return uri.Host.Length > 0 ? uri : SipUri.Parse("sip:" + uri.User + "@" + Domain);
         }
