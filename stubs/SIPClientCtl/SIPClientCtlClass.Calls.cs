@@ -350,7 +350,7 @@ namespace SIPActiveXLib
                 Respond(invite, from, 486, "Busy Here");
                 return;
             }
-            if (!string.IsNullOrEmpty(ForwardURI))
+            if (!string.IsNullOrWhiteSpace(ForwardURI))
             {
                 SipMessage redirect = NewResponse(invite, 302, "Moved Temporarily", NewToken());
                 redirect.Add("Contact", "<" + Target(ForwardURI) + ">");
