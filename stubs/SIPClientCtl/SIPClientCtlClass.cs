@@ -513,8 +513,6 @@ namespace SIPActiveXLib
 
         sealed class Transaction
         {
-            public SipMessage Request;
-            public IPEndPoint To;
             public Action<SipMessage> OnResponse;
             public Timer Timer;
         }
@@ -528,7 +526,7 @@ namespace SIPActiveXLib
         void SendRequest(SipMessage request, IPEndPoint to, Action<SipMessage> onResponse)
         {
             string key = request.Branch + " " + request.CSeqMethod;
-            var tx = new Transaction { Request = request, To = to, OnResponse = onResponse };
+            var tx = new Transaction { OnResponse = onResponse };
             tx.Timer = new Timer(_ =>
             {
                 lock (sync)
