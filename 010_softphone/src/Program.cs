@@ -13,7 +13,7 @@ namespace softphone
 		{
 			AxSIPActiveXLib.AxSIPClientCtl ctl = new AxSIPActiveXLib.AxSIPClientCtl();
 			ctl.CreateControl();
-			Application.Run(new Settings(ref ctl));
+			new Settings(ref ctl).ShowDialog();
 		}
 	}
 }
