@@ -63,9 +63,8 @@ Public Class PagerForm
 		ElseIf (e.KeyCode = Keys.Enter AndAlso e.Control) Then
 			Dim message As String = Me.TbMessage.Text
 			Dim remoteURI As String = Me.TbDestinationURI.Text
-			' Drops the last two characters, one CRLF pair; with fewer than two characters
-			' Substring throws outside SendMessage's Try.
-			message = message.Substring(0, message.Length - 2)
+			' Drops the line break that the Enter key typed.
+			message = message.TrimEnd(ControlChars.Cr, ControlChars.Lf)
 
 			SendMessage(remoteURI, message)
 		End If

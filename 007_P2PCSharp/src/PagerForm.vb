@@ -49,9 +49,9 @@ Public Class PagerForm
         If e.KeyCode = Keys.Escape Then
             Me.Close()
         ElseIf e.KeyCode = Keys.Enter AndAlso e.Control Then
-            ' Drops the last two characters, the CRLF the Enter key typed.
+            ' Drops the line break that the Enter key typed.
             Dim message As String = Me._message.Text
-            SendMessage(Me._destinationURI.Text, message.Substring(0, message.Length - 2))
+            SendMessage(Me._destinationURI.Text, message.TrimEnd(ControlChars.Cr, ControlChars.Lf))
         End If
     End Sub
 End Class

@@ -208,6 +208,12 @@ Public Class P2PCSharpTests
         Assert.Equal("hi alice", alicePager._conversation.Items(3))
         Assert.Equal(2, Pagers().Count)
 
+        ' Ctrl+Enter sends what was typed, without the line break the Enter key typed.
+        bobPager._message.Text = "a" & vbLf
+        bobPager.TbMessage_KeyUp(bobPager._message, New KeyEventArgs(Keys.Control Or Keys.Enter))
+        WaitFor(Function() alicePager._conversation.Items.Count = 6)
+        Assert.Equal("a", alicePager._conversation.Items(5))
+
         alice._sipUri.Text = "nobody@127.0.0.1:5599"
         alice._btnPager.PerformClick()
         Dim lostPager As PagerForm = Pagers().Single(Function(p) p IsNot alicePager AndAlso p IsNot bobPager)
