@@ -339,24 +339,15 @@ Public Class CSharpDemoTests
       Assert.Contains("Hello", pager.LbConversation.Items.Cast(Of String)())
       Assert.Equal(String.Empty, pager.TbMessage.Text)
 
-      r.SendPagerMessage(Address(formPort), "Hi there", String.Empty)
-      UI.WaitFor(Function() Application.OpenForms.OfType(Of PagerForm)().Any(Function(p) p.LbConversation.Items.Contains("Hi there")))
-   End Sub
-
-   ''' <summary>Ctrl+Enter sends what was typed, without the line break the Enter key typed.</summary>
-   <Fact>
-   Public Sub PagerCtrlEnterSendsWhatWasTyped()
-      Start()
-      Dim r As SIPClientCtlClass = NewRemote()
-      Dim received As String = Nothing
-      AddHandler r.OnPIMIncomingMessage, Sub(fromUri, toUri, message) received = message
-      form.TbSipUri.Text = Address(r.UDPPort)
-      form.BtnPager.PerformClick()
-      Dim pager As PagerForm = Application.OpenForms.OfType(Of PagerForm)().Single()
+      ' Ctrl+Enter sends what was typed, without the line break the Enter key typed.
+      received = Nothing
       pager.TbMessage.Text = "hello" & vbLf
       pager.TbMessage_KeyUp(pager.TbMessage, New KeyEventArgs(Keys.Control Or Keys.Enter))
       UI.WaitFor(Function() received IsNot Nothing)
       Assert.Equal("hello", received)
+
+      r.SendPagerMessage(Address(formPort), "Hi there", String.Empty)
+      UI.WaitFor(Function() Application.OpenForms.OfType(Of PagerForm)().Any(Function(p) p.LbConversation.Items.Contains("Hi there")))
    End Sub
 
    <Fact>
