@@ -4,6 +4,8 @@ using System.Windows.Forms;
 using AxSIPActiveXLib;
 
 using System.Xml;
+using System.Text;
+using System.Security.Cryptography;
 
 namespace softphone
 {
@@ -109,6 +111,9 @@ namespace softphone
 					i = nIndex;
 			}
 
+			if (num >= 0)
+				CbSpeakerDevice.SelectedIndex = i;
+
 			// Microphone devices
 			CbMicrophoneDevice.Items.Clear();
 
@@ -124,6 +129,9 @@ namespace softphone
 				if (item == sDevice)
 					i = nIndex;
 			}
+
+			if (num >= 0)
+				CbMicrophoneDevice.SelectedIndex = i;
 		}
 
 		/// <summary>
@@ -166,7 +174,7 @@ namespace softphone
 				nodes = doc.GetElementsByTagName("TbListenIP");
 				TbListenIP.Text = nodes[0].InnerText;
 				nodes = doc.GetElementsByTagName("TbPassword");
-				TbPassword.Text = nodes[0].InnerText;
+				TbPassword.Text = Unprotect(nodes[0].InnerText);
 				nodes = doc.GetElementsByTagName("TbSIPProxy");
 				TbSIPProxy.Text = nodes[0].InnerText;
 				nodes = doc.GetElementsByTagName("TbListenPort");
@@ -189,7 +197,7 @@ namespace softphone
 				nodes = doc.GetElementsByTagName("TbNatUsername");
 				TbNatUsername.Text = nodes[0].InnerText;
 				nodes = doc.GetElementsByTagName("TbNatPassword");
-				TbNatPassword.Text = nodes[0].InnerText;
+				TbNatPassword.Text = Unprotect(nodes[0].InnerText);
 				nodes = doc.GetElementsByTagName("CbICE");
 				CbICE.Checked = bool.Parse(nodes[0].InnerText);
 				nodes = doc.GetElementsByTagName("CbNatType");
@@ -252,7 +260,7 @@ namespace softphone
 			writer.WriteEndElement();
 
 			writer.WriteStartElement("TbPassword", "");
-			writer.WriteString(TbPassword.Text);
+			writer.WriteString(Protect(TbPassword.Text));
 			writer.WriteEndElement();
 
 			writer.WriteStartElement("TbListenPort", "");
@@ -294,7 +302,7 @@ namespace softphone
 			writer.WriteEndElement();
 
 			writer.WriteStartElement("TbNatPassword", "");
-			writer.WriteString(TbNatPassword.Text);
+			writer.WriteString(Protect(TbNatPassword.Text));
 			writer.WriteEndElement();
 		
 			writer.WriteStartElement("CbICE", "");
@@ -339,6 +347,29 @@ namespace softphone
 			writer.WriteEndDocument();
 			
 			writer.Close();
+		}
+
+		/// <summary>
+		/// Passwords are kept encrypted for the current user, so settings.xml holds no clear text.
+		/// </summary>
+		static string Protect(string text)
+		{
+			return Convert.ToBase64String(ProtectedData.Protect(Encoding.UTF8.GetBytes(text), null, DataProtectionScope.CurrentUser));
+		}
+
+		/// <summary>
+		/// A value that does not decrypt, such as a password saved in clear text before, is read as it is.
+		/// </summary>
+		static string Unprotect(string text)
+		{
+			try
+			{
+				return Encoding.UTF8.GetString(ProtectedData.Unprotect(Convert.FromBase64String(text), null, DataProtectionScope.CurrentUser));
+			}
+			catch
+			{
+				return text;
+			}
 		}
 
 		private void CbMicrophoneDevice_SelectedIndexChanged(object sender, System.EventArgs e)
@@ -387,21 +418,18 @@ namespace softphone
 
 		private void Disable_alive_CheckedChanged(object sender, System.EventArgs e)
 		{
-			// Acts only when the box becomes checked. Unchecking sends nothing to the control.
-			if( Disable_alive.Checked == true )
+			// Checking the box turns keep-alive off. Unchecking it turns keep-alive on at the typed interval.
+			try
 			{
-				try
-				{
-					// A non-numeric interval makes int.Parse throw, and the error is reported.
-					if( TbKeepaliveInterval.Text.Length > 0)
-						AxSIPClientCtl.EnableKeepAlive(int.Parse(TbKeepaliveInterval.Text));
-					else
-					    AxSIPClientCtl.DisableKeepAlive();
-				}
-				catch(Exception ex)
-				{
-					ReportError(ex);
-				}
+				// A non-numeric interval makes int.Parse throw, and the error is reported.
+				if( Disable_alive.Checked == false && TbKeepaliveInterval.Text.Length > 0)
+					AxSIPClientCtl.EnableKeepAlive(int.Parse(TbKeepaliveInterval.Text));
+				else
+				    AxSIPClientCtl.DisableKeepAlive();
+			}
+			catch(Exception ex)
+			{
+				ReportError(ex);
 			}
 		}
 

@@ -52,14 +52,23 @@ namespace Tests
             Field<TextBox>(dialog, "TbSIPProxy").Text = "127.0.0.1:5080";
             Field<CheckBox>(dialog, "CbAGC").Checked = true;
             Field<CheckBox>(dialog, "CbICE").Checked = true;
+            Field<TextBox>(dialog, "TbPassword").Text = "secret";
             Assert.True(ctl.AGC);
             Assert.True(ctl.ICE);
+            // The box labelled Disable turns keep-alive off; unticking it turns it on.
+            Field<TextBox>(dialog, "TbKeepaliveInterval").Text = "30";
+            Field<CheckBox>(dialog, "Disable_alive").Checked = true;
+            Assert.Equal(0, ctl.NATKeepAlive);
+            Field<CheckBox>(dialog, "Disable_alive").Checked = false;
+            Assert.Equal(30, ctl.NATKeepAlive);
             typeof(Settings).GetMethod("Save", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(dialog, null);
+            Assert.DoesNotContain("secret", File.ReadAllText("settings.xml"));
 
             AxSIPClientCtl next;
             Settings reopened = Open(out next);
             Assert.Equal("alice", Field<TextBox>(reopened, "TbLoginID").Text);
             Assert.Equal("127.0.0.1:5080", Field<TextBox>(reopened, "TbSIPProxy").Text);
+            Assert.Equal("secret", Field<TextBox>(reopened, "TbPassword").Text);
             Assert.True(Field<CheckBox>(reopened, "CbAGC").Checked);
             Assert.True(next.AGC);
             Assert.True(next.ICE);
