@@ -410,14 +410,13 @@ Public Class MainForm
             UpdateCallButtons()
 
             ' Device indexes saved at shutdown override the device the control reports; a negative
-            ' value means nothing was saved. An index beyond the current device list throws, and
-            ' the NAT, phone, audio and registration steps below are then skipped and the error
-            ' reported.
-            If My.Settings.Default.SpeakerDevice >= 0 Then
+            ' value means nothing was saved. An index beyond the current device list, such as after
+            ' a device was removed, keeps the device the control reports.
+            If My.Settings.Default.SpeakerDevice >= 0 AndAlso My.Settings.Default.SpeakerDevice < CbSpeakerDevice.Items.Count Then
                CbSpeakerDevice.SelectedIndex = My.Settings.Default.SpeakerDevice
             End If
 
-            If My.Settings.Default.MicrophoneDevice >= 0 Then
+            If My.Settings.Default.MicrophoneDevice >= 0 AndAlso My.Settings.Default.MicrophoneDevice < CbMicrophoneDevice.Items.Count Then
                CbMicrophoneDevice.SelectedIndex = My.Settings.Default.MicrophoneDevice
             End If
 

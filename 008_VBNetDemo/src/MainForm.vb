@@ -419,13 +419,12 @@ Public Class MainForm
                 UpdateCallButtons()
 
                 ' A saved index replaces the device chosen above. An index past the current device
-                ' list throws, and the outer Catch then reports it and skips the NAT, phone, audio
-                ' and registration steps below.
-                If My.Settings.SpeakerDevice >= 0 Then
+                ' list, such as after a device was removed, keeps the device chosen above.
+                If My.Settings.SpeakerDevice >= 0 AndAlso My.Settings.SpeakerDevice < CbSpeakerDevice.Items.Count Then
                     CbSpeakerDevice.SelectedIndex = My.Settings.SpeakerDevice
                 End If
 
-                If My.Settings.MicrophoneDevice >= 0 Then
+                If My.Settings.MicrophoneDevice >= 0 AndAlso My.Settings.MicrophoneDevice < CbMicrophoneDevice.Items.Count Then
                     CbMicrophoneDevice.SelectedIndex = My.Settings.MicrophoneDevice
                 End If
 
