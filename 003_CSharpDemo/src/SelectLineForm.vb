@@ -3,7 +3,8 @@ Public Class SelectLineForm
 	Private SourceLine As Integer
 	Private ReadOnly Property DestinationLine As Integer
 		Get
-			Dim selectedLine As Integer = 0
+			' With no row selected this is the source line, so Transfer stays disabled.
+			Dim selectedLine As Integer = SourceLine
 
 			If (LvCallList.SelectedIndices.Count > 0) Then
 				selectedLine = LvCallList.SelectedIndices(0)
@@ -27,7 +28,7 @@ Public Class SelectLineForm
 			callStateItem = callStateItem.Replace("CallState_", String.Empty)
 
 			lineItem.SubItems.Add(callStateItem)
-			lineItem.SubItems.Add(String.Empty)
+			lineItem.SubItems.Add(AxSIPClientCtl.get_RemoteURI(lineId))
 		Next
 		LvCallList.SelectedIndices.Add(0)
 

@@ -7,7 +7,8 @@ Public Class SelectLineForm
 
     Private ReadOnly Property DestinationLine() As Integer
         Get
-            DestinationLine = 0
+            ' With no row selected this is the source line, so Transfer stays disabled.
+            DestinationLine = SourceLineIndex
             If LvCallList.SelectedIndices.Count > 0 Then
                 ' Row index equals line number because the constructor adds one row per line, in
                 ' order.
@@ -29,7 +30,7 @@ Public Class SelectLineForm
             ' Strips the enum prefix, e.g. CallState_Talking shows as Talking.
             statusText = statusText.Replace("CallState_", String.Empty)
             lvItem.SubItems.Add(statusText)
-            lvItem.SubItems.Add(String.Empty)
+            lvItem.SubItems.Add(axSIPClientCtl.get_RemoteURI(i))
         Next
 
         LvCallList.SelectedIndices.Add(0)
