@@ -110,9 +110,6 @@ Public Class AccountSettingsForm
             My.Settings.Default.NatPassword = TbNatPassword.Text
             My.Settings.Default.NatType = CbNatType.SelectedIndex
             My.Settings.Default.ICE = ChkICE.Checked
-            ' The NAT values must be stored before this call, because ApplyNATSettings reads
-            ' My.Settings, not the text boxes.
-            ApplyNATSettings(Me._mainForm)
 
             ' No reason to do this since it does not get applied until the control is initialized.
             My.Settings.Default.LoginID = TbLoginID.Text
@@ -126,9 +123,12 @@ Public Class AccountSettingsForm
             My.Settings.Default.ListenPort = TbListenPort.Text
             My.Settings.Default.TransportType = CbTransportType.SelectedIndex
             My.Settings.Default.AutoRegister = ChkAutoRegister.Checked
+
+            ' The NAT values must be stored before this call, because ApplyNATSettings reads
+            ' My.Settings, not the text boxes. It comes last, so an error such as a non-numeric
+            ' port leaves every field saved; the dialog still closes with OK.
+            ApplyNATSettings(Me._mainForm)
         Catch ex As Exception
-            ' Any exception, such as a non-numeric port, skips the assignments after it, so later
-            ' fields stay unsaved; the dialog still closes with OK.
             Me._mainForm.ReportError(ex)
         End Try
     End Sub

@@ -3,7 +3,8 @@ Public Class PhoneSettingsForm
 
    ''' <summary>
    ''' Ringtone, DND, forwarding and keep-alive go to the control only once it is initialized, and
-   ''' logging only before that. Any exception silently ends the remaining assignments.
+   ''' logging only before that. Any exception, such as a non-numeric keep-alive interval, ends the
+   ''' remaining assignments and is reported.
    ''' </summary>
    Friend Shared Sub ApplySettings(ByVal mainForm As MainForm)
       Try
@@ -26,7 +27,8 @@ Public Class PhoneSettingsForm
 
          ' DNS SRV is applied whether or not the control is initialized.
          CSharpDemo.MainForm.AxSIPClientCtl.DnsSrvEnabled = My.Settings.EnableDnsSrv
-      Catch
+      Catch ex As Exception
+         mainForm.ReportError(ex)
       End Try
    End Sub
 

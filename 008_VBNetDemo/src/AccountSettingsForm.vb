@@ -114,11 +114,8 @@ Public Class AccountSettingsForm
             My.Settings.NatPort = Me.TbNatPort.Text
             My.Settings.NatUsername = Me.TbNatUsername.Text
             My.Settings.NatPassword = Me.TbNatPassword.Text
-            ' NAT settings are stored and applied first. If that throws, the account fields below
-            ' are not stored.
             My.Settings.NatType = Me.CbNatType.SelectedIndex
             My.Settings.ICE = Me.ChkICE.Checked
-            ApplyNATSettings(Me.MainForm)
 
             My.Settings.LoginID = Me.TbLoginID.Text
             My.Settings.UserID = Me.TbUserID.Text
@@ -130,6 +127,9 @@ Public Class AccountSettingsForm
             My.Settings.ListenPort = Me.TbListenPort.Text
             My.Settings.TransportType = Me.CbTransportType.SelectedIndex
             My.Settings.AutoRegister = Me.ChkAutoRegister.Checked
+            ' NAT settings are applied once every field is stored, so an error such as a
+            ' non-numeric port loses none of them.
+            ApplyNATSettings(Me.MainForm)
         Catch ex As Exception
             Me.MainForm.ReportError(ex)
         End Try

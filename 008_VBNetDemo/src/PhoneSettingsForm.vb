@@ -20,6 +20,7 @@ Public Class PhoneSettingsForm
             ' DNS SRV is applied in either state.
             mainForm.AxSIPClientCtl.DnsSrvEnabled = My.Settings.EnableDnsSrv
         Catch ex As Exception
+            mainForm.ReportError(ex)
         End Try
     End Sub
     Private OwnerMainForm As MainForm
