@@ -297,13 +297,17 @@ Public Class CSharpDemoTests
       UI.WaitFor(Function() LineStatus(0) = "Local Hold")
       Dial(1, d)
       form.TbSipUri.Text = String.Empty
-      Dim canTransfer As Boolean
+      Dim canTransfer, canTransferToNoLine As Boolean
       OnDialog(Of SelectLineForm)(Sub(dlg)
+                                     dlg.LvCallList.SelectedIndices.Clear()
+                                     canTransferToNoLine = dlg.BtnTransfer.Enabled
+                                     dlg.LvCallList.SelectedIndices.Add(0)
                                      canTransfer = dlg.BtnTransfer.Enabled
                                      dlg.BtnTransfer.PerformClick()
                                   End Sub)
       form.BtnTransfer.PerformClick()
       Assert.True(canTransfer)
+      Assert.False(canTransferToNoLine)
       UI.WaitFor(Function() Talks(c, d) AndAlso LineStatus(0) = "Free" AndAlso LineStatus(1) = "Free")
    End Sub
 
@@ -428,7 +432,10 @@ Public Class CSharpDemoTests
 
    <Fact>
    Public Sub DevicesVolumesMutesAndMeters()
+      ' A saved speaker that is no longer there leaves the control's own.
+      Settings.SpeakerDevice = 5
       Start()
+      Assert.Equal("Initialized", Status)
       Assert.Equal(form.AxSIPClientCtl.OutputDeviceName, form.CbSpeakerDevice.Text)
       Assert.Equal(form.AxSIPClientCtl.InputDeviceName, form.CbMicrophoneDevice.Text)
       form.TbSpeakerVolume.Value = 80

@@ -284,6 +284,26 @@ Public Class VBNetDemoTests
         a.TbSipUri.Text = "u5433"
         a.BtnDial.PerformClick()
         WaitFor(Function() a.TsslStatus.Text = "Disconnected: 486: Busy Here")
+
+        ' A keep-alive interval that is not a number is reported.
+        WhenShown(Of PhoneSettingsForm)(
+            Sub(dialog)
+                dialog.TbKeepaliveInterval.Text = "abc"
+                dialog.BtnOk.PerformClick()
+            End Sub)
+        Dim reported As Boolean
+        Dim closer As New Timer With {.Interval = 50}
+        AddHandler closer.Tick,
+            Sub()
+                For Each box As Form In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                    reported = True
+                    box.Close()
+                Next
+            End Sub
+        closer.Start()
+        b.PhoneToolStripMenuItem.PerformClick()
+        closer.Dispose()
+        Assert.True(reported)
     End Sub
 
     <Fact>
