@@ -237,11 +237,12 @@ Public Class MainForm
                 ' This must come after UpdateControls, which enables Hold, Hang Up, Transfer and
                 ' Dial regardless of the line state. UpdateCallButtons narrows them again.
                 UpdateCallButtons()
-                ' This raises SelectedIndexChanged, which disables the username and password boxes
-                ' for STUN after UpdateControls enabled them. It also gives _natType a selection,
-                ' which UpdateNatControls and BtnEnableNat_Click need because they call
-                ' SelectedItem.ToString().
+                ' This gives _natType a selection, which UpdateNatControls and BtnEnableNat_Click
+                ' need because they call SelectedItem.ToString(). UpdateNatControls then disables
+                ' the username and password boxes for STUN after UpdateControls enabled them; the
+                ' index may already be 0 from an earlier Initialize, which raises no event.
                 _natType.SelectedIndex = 0
+                UpdateNatControls()
 
                 Me._btnInitialize.Text = "Shutdown"
                 SetStatus("Initialized")
@@ -460,7 +461,8 @@ Public Class MainForm
     End Sub
 
     Public Sub LvIncomingCalls_SelectedIndexChanged(sender As Object, e As EventArgs)
-        If Me._incomingCalls.SelectedIndices.Count > 0 Then
+        ' The rows stay after Shutdown; selecting one then leaves the buttons off.
+        If Me._incomingCalls.SelectedIndices.Count > 0 AndAlso _axSIPClientCtl.IsInitialized Then
             Dim lineNo As Integer = Me._incomingCalls.SelectedIndices(0)
             _axSIPClientCtl.PhoneLine = lineNo
             UpdateCallButtons()

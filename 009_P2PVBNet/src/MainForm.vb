@@ -345,6 +345,8 @@ Public Class MainForm
 
                 REM cause UI events
                 CbNatType.SelectedIndex = 0
+                ' An index already 0 from an earlier Initialize raises no event.
+                UpdateNatControls()
 
                 BtnInitialize.Text = "Shutdown"
                 SetStatus("Initialized")
@@ -599,11 +601,11 @@ Public Class MainForm
     End Sub
 
     Private Sub LvIncomingCalls_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles LvIncomingCalls.SelectedIndexChanged
-        If LvIncomingCalls.SelectedIndices.Count > 0 Then
+        If LvIncomingCalls.SelectedIndices.Count > 0 AndAlso AxSIPClientCtl.IsInitialized Then
             Dim lineNo As Integer
             lineNo = LvIncomingCalls.SelectedIndices(0)
             ' The SDK's current line follows the user's row. When a click leaves nothing selected,
-            ' the line and buttons stay as they were.
+            ' or the rows are left over from a Shutdown, the line and buttons stay as they were.
             AxSIPClientCtl.PhoneLine = lineNo
             UpdateCallButtons()
         End If
