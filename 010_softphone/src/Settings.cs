@@ -209,11 +209,16 @@ namespace softphone
 				try
 				{
 					// Devices
+					// -1 was saved when no device was selected; the current device then stays.
 					nodes = doc.GetElementsByTagName("CbSpeakerDevice");
-					CbSpeakerDevice.SelectedIndex = int.Parse(nodes[0].InnerText);
+					int nDevice = int.Parse(nodes[0].InnerText);
+					if (nDevice >= 0)
+						CbSpeakerDevice.SelectedIndex = nDevice;
 
 					nodes = doc.GetElementsByTagName("CbMicrophoneDevice");
-					CbMicrophoneDevice.SelectedIndex = int.Parse(nodes[0].InnerText);
+					nDevice = int.Parse(nodes[0].InnerText);
+					if (nDevice >= 0)
+						CbMicrophoneDevice.SelectedIndex = nDevice;
 				}
 				catch 
 				{
