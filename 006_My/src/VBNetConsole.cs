@@ -28,7 +28,7 @@ sealed class VBNetConsole
     /// </summary>
     public static void DoTrace(object parameter)
     {
-        System.Console.WriteLine("$> {0}", System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(parameter));
+        System.Console.WriteLine("$> {0}", parameter);
     }
     public static void Trace(string text)
     {
@@ -71,8 +71,8 @@ sealed class VBNetConsole
 
     public static void clientCtl_OnPlayfileStop(string sFromURI, int nLine)
     {
-        ((SIPActiveXLib.ISIPClientCtl)clientCtl).PhoneLine = nLine;
-        ((SIPActiveXLib.ISIPClientCtl)clientCtl).Disconnect();
+        clientCtl.PhoneLine = nLine;
+        clientCtl.Disconnect();
     }
 
     /// <summary>
@@ -83,99 +83,96 @@ sealed class VBNetConsole
     {
         if (args.Length > 0)
         {
-            ((SIPActiveXLib.ISIPClientCtl)clientCtl).UDPPort = Microsoft.VisualBasic.CompilerServices.Conversions.ToInteger(args[0]);
+            clientCtl.UDPPort = Microsoft.VisualBasic.CompilerServices.Conversions.ToInteger(args[0]);
         }
-        ((SIPActiveXLib._ISIPClientCtlEvents_Event)clientCtl).OnRegistrationSuccess += new SIPActiveXLib._ISIPClientCtlEvents_OnRegistrationSuccessEventHandler(clientCtl_OnRegistrationSuccess);
-        ((SIPActiveXLib._ISIPClientCtlEvents_Event)clientCtl).OnRegistrationFailure += new SIPActiveXLib._ISIPClientCtlEvents_OnRegistrationFailureEventHandler(clientCtl_OnRegistrationFailure);
-        ((SIPActiveXLib._ISIPClientCtlEvents_Event)clientCtl).OnUnregistration += new SIPActiveXLib._ISIPClientCtlEvents_OnUnregistrationEventHandler(clientCtl_OnUnregistration);
-        ((SIPActiveXLib._ISIPClientCtlEvents_Event)clientCtl).OnConnectingLine += new SIPActiveXLib._ISIPClientCtlEvents_OnConnectingLineEventHandler(clientCtl_OnConnectingLine);
-        ((SIPActiveXLib._ISIPClientCtlEvents_Event)clientCtl).OnConnected += new SIPActiveXLib._ISIPClientCtlEvents_OnConnectedEventHandler(clientCtl_OnConnected);
-        ((SIPActiveXLib._ISIPClientCtlEvents_Event)clientCtl).OnTerminatedLine += new SIPActiveXLib._ISIPClientCtlEvents_OnTerminatedLineEventHandler(clientCtl_OnTerminatedLine);
-        ((SIPActiveXLib._ISIPClientCtlEvents_Event)clientCtl).OnPlayfileStop += new SIPActiveXLib._ISIPClientCtlEvents_OnPlayfileStopEventHandler(clientCtl_OnPlayfileStop);
+        clientCtl.OnRegistrationSuccess += new SIPActiveXLib._ISIPClientCtlEvents_OnRegistrationSuccessEventHandler(clientCtl_OnRegistrationSuccess);
+        clientCtl.OnRegistrationFailure += new SIPActiveXLib._ISIPClientCtlEvents_OnRegistrationFailureEventHandler(clientCtl_OnRegistrationFailure);
+        clientCtl.OnUnregistration += new SIPActiveXLib._ISIPClientCtlEvents_OnUnregistrationEventHandler(clientCtl_OnUnregistration);
+        clientCtl.OnConnectingLine += new SIPActiveXLib._ISIPClientCtlEvents_OnConnectingLineEventHandler(clientCtl_OnConnectingLine);
+        clientCtl.OnConnected += new SIPActiveXLib._ISIPClientCtlEvents_OnConnectedEventHandler(clientCtl_OnConnected);
+        clientCtl.OnTerminatedLine += new SIPActiveXLib._ISIPClientCtlEvents_OnTerminatedLineEventHandler(clientCtl_OnTerminatedLine);
+        clientCtl.OnPlayfileStop += new SIPActiveXLib._ISIPClientCtlEvents_OnPlayfileStopEventHandler(clientCtl_OnPlayfileStop);
         PrintHelp();
         while (true)
         {
             string command = System.Console.ReadLine();
-            if (command == null || Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "q", false) == 0)
+            if (command == null || command == "q")
             {
                 break;
             }
             try
             {
-                if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "u", false) == 0)
+                if (command == "u")
                 {
                     System.Console.Write("Username: ");
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).UserID = System.Console.ReadLine();
+                    clientCtl.UserID = System.Console.ReadLine();
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "p", false) == 0)
+                else if (command == "p")
                 {
                     System.Console.Write("Password: ");
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).Password = System.Console.ReadLine();
+                    clientCtl.Password = System.Console.ReadLine();
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "d", false) == 0)
+                else if (command == "d")
                 {
                     System.Console.Write("Registration proxy: ");
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).RegistrationProxy = System.Console.ReadLine();
+                    clientCtl.RegistrationProxy = System.Console.ReadLine();
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "i", false) == 0)
+                else if (command == "i")
                 {
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).Initialize("0.0.0.0");
+                    clientCtl.Initialize("0.0.0.0");
                     System.Console.WriteLine("Initialized");
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "s", false) == 0)
+                else if (command == "s")
                 {
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).Shutdown();
+                    clientCtl.Shutdown();
                     System.Console.WriteLine("Shut down");
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "r", false) == 0)
+                else if (command == "r")
                 {
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).Register();
+                    clientCtl.Register();
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "U", false) == 0)
+                else if (command == "U")
                 {
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).UnRegister();
+                    clientCtl.UnRegister();
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "a", false) == 0)
+                else if (command == "a")
                 {
                     System.Console.Write("Phone line: ");
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).PhoneLine = Microsoft.VisualBasic.CompilerServices.Conversions.ToInteger(System.Console.ReadLine());
+                    clientCtl.PhoneLine = Microsoft.VisualBasic.CompilerServices.Conversions.ToInteger(System.Console.ReadLine());
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "c", false) == 0)
+                else if (command == "c")
                 {
                     System.Console.Write("SIP URI: ");
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).Connect(System.Console.ReadLine());
+                    clientCtl.Connect(System.Console.ReadLine());
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "H", false) == 0)
+                else if (command == "H")
                 {
-                    ((SIPActiveXLib.ISIPClientCtl)clientCtl).Disconnect();
+                    clientCtl.Disconnect();
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "l", false) == 0)
+                else if (command == "l")
                 {
-                    int num = ((SIPActiveXLib.ISIPClientCtl)clientCtl).MaxPhoneLines - 1;
-                    for (int line = 0; line <= num; line++)
+                    for (int line = 0; line < clientCtl.MaxPhoneLines; line++)
                     {
-                        SIPActiveXLib.CallState state = ((SIPActiveXLib.ISIPClientCtl)clientCtl).get_CallState(line);
+                        SIPActiveXLib.CallState state = clientCtl.get_CallState(line);
                         if (state != SIPActiveXLib.CallState.Lcs_Free)
                         {
-                            System.Console.WriteLine("line#{0} {1} {2}", line, state, ((SIPActiveXLib.ISIPClientCtl)clientCtl).get_RemoteURI(line));
+                            System.Console.WriteLine("line#{0} {1} {2}", line, state, clientCtl.get_RemoteURI(line));
                         }
                     }
                 }
-                else if (Microsoft.VisualBasic.CompilerServices.Operators.CompareString(command, "h", false) == 0)
+                else if (command == "h")
                 {
                     PrintHelp();
                 }
             }
             catch (System.Exception ex)
             {
-                Microsoft.VisualBasic.CompilerServices.ProjectData.SetProjectError(ex);
                 System.Console.WriteLine("Error: " + ex.Message);
-                Microsoft.VisualBasic.CompilerServices.ProjectData.ClearProjectError();
             }
         }
-        if (((SIPActiveXLib.ISIPClientCtl)clientCtl).IsInitialized)
+        if (clientCtl.IsInitialized)
         {
-            ((SIPActiveXLib.ISIPClientCtl)clientCtl).Shutdown();
+            clientCtl.Shutdown();
         }
     }
 }
