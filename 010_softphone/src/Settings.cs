@@ -96,11 +96,11 @@ namespace softphone
 			
 			// The count is turned into a last index, so a count of 3 gives 0..2. A count of 0
 			// gives -1 and the loop adds nothing.
-			int n, num = AxSIPClientCtl.OutDevNum - 1;
+			int n, nLastIndex = AxSIPClientCtl.OutDevNum - 1;
 			string sDevice = AxSIPClientCtl.OutputDeviceName;
 			int i = 0;
 
-			for(n = 0; n <= num; n++)
+			for(n = 0; n <= nLastIndex; n++)
 			{
 				string item = AxSIPClientCtl.GetOutDevName(n);
 				// Add returns the position the item was placed at, which is the index the control
@@ -111,17 +111,17 @@ namespace softphone
 					i = nIndex;
 			}
 
-			if (num >= 0)
+			if (nLastIndex >= 0)
 				CbSpeakerDevice.SelectedIndex = i;
 
 			// Microphone devices
 			CbMicrophoneDevice.Items.Clear();
 
-			num = AxSIPClientCtl.InDevNum - 1;
+			nLastIndex = AxSIPClientCtl.InDevNum - 1;
 			sDevice = AxSIPClientCtl.InputDeviceName;
 			i = 0;
 
-			for(n = 0; n <= num; n++)
+			for(n = 0; n <= nLastIndex; n++)
 			{
 				string item = AxSIPClientCtl.GetInDevName(n);
 				int nIndex = CbMicrophoneDevice.Items.Add(item);
@@ -130,7 +130,7 @@ namespace softphone
 					i = nIndex;
 			}
 
-			if (num >= 0)
+			if (nLastIndex >= 0)
 				CbMicrophoneDevice.SelectedIndex = i;
 		}
 
