@@ -1304,8 +1304,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("URLGetDisplayName", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.URLGetDisplayName(sURL);
-			return _retVal;
+			return ocx.URLGetDisplayName(sURL);
 		}
 
 		/// <summary>
@@ -1317,8 +1316,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("URLGetUserName", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.URLGetUserName(sURL);
-			return _retVal;
+			return ocx.URLGetUserName(sURL);
 		}
 
 		/// <summary>
@@ -1330,8 +1328,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("URLGetHost", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.URLGetHost(sURL);
-			return _retVal;
+			return ocx.URLGetHost(sURL);
 		}
 
 		/// <summary>
@@ -1345,8 +1342,7 @@ namespace AxSIPActiveXLib
 			}
 			// Returns an Int32 straight from the control. The value for a URL without an explicit
 			// port is decided by the control.
-			System.Int32 _retVal = ocx.URLGetPort(sURL);
-			return _retVal;
+			return ocx.URLGetPort(sURL);
 		}
 
 		/// <summary>
@@ -1358,8 +1354,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("URLGetAOR", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.URLGetAOR(sURL);
-			return _retVal;
+			return ocx.URLGetAOR(sURL);
 		}
 
 		/// <summary>
@@ -1373,8 +1368,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("get_NegotiatedCodecName", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.get_NegotiatedCodecName(nLine);
-			return _retVal;
+			return ocx.get_NegotiatedCodecName(nLine);
 		}
 
 		/// <summary>
@@ -1386,8 +1380,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("get_NegotiatedPayloadType", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.Int32 _retVal = ocx.get_NegotiatedPayloadType(nLine);
-			return _retVal;
+			return ocx.get_NegotiatedPayloadType(nLine);
 		}
 
 		/// <summary>
@@ -1401,8 +1394,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("get_LocalIP", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.get_LocalIP(nIndex);
-			return _retVal;
+			return ocx.get_LocalIP(nIndex);
 		}
 
 		/// <summary>
@@ -1414,8 +1406,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("get_NetworkAdapter", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.get_NetworkAdapter(nIndex);
-			return _retVal;
+			return ocx.get_NetworkAdapter(nIndex);
 		}
 
 		/// <summary>
@@ -1428,8 +1419,7 @@ namespace AxSIPActiveXLib
 				throw new AxHost.InvalidActiveXStateException("get_CallState", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
 			// CallState is the enum from the interop assembly, returned unchanged.
-			SIPActiveXLib.CallState _retVal = ocx.get_CallState(nLine);
-			return _retVal;
+			return ocx.get_CallState(nLine);
 		}
 
 		/// <summary>
@@ -1441,8 +1431,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("get_RemoteURI", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.get_RemoteURI(nLine);
-			return _retVal;
+			return ocx.get_RemoteURI(nLine);
 		}
 
 		/// <summary>
@@ -1454,8 +1443,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("get_LineResponseCode", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.Int32 _retVal = ocx.get_LineResponseCode(nLine);
-			return _retVal;
+			return ocx.get_LineResponseCode(nLine);
 		}
 
 		/// <summary>
@@ -1467,8 +1455,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("get_LineResponseText", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.get_LineResponseText(nLine);
-			return _retVal;
+			return ocx.get_LineResponseText(nLine);
 		}
 
 		/// <summary>
@@ -1543,8 +1530,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("GetVoiceCodecName", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.GetVoiceCodecName(nCodecNo);
-			return _retVal;
+			return ocx.GetVoiceCodecName(nCodecNo);
 		}
 
 		/// <summary>
@@ -1909,8 +1895,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("GetOutDevName", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.GetOutDevName(nIndex);
-			return _retVal;
+			return ocx.GetOutDevName(nIndex);
 		}
 
 		/// <summary>
@@ -1922,8 +1907,7 @@ namespace AxSIPActiveXLib
 			{
 				throw new AxHost.InvalidActiveXStateException("GetInDevName", AxHost.ActiveXInvokeKind.MethodInvoke);
 			}
-			System.String _retVal = ocx.GetInDevName(nIndex);
-			return _retVal;
+			return ocx.GetInDevName(nIndex);
 		}
 
 		/// <summary>
@@ -1978,8 +1962,7 @@ namespace AxSIPActiveXLib
 			}
 			// The returned string comes straight from the control. Its meaning is defined by the
 			// control, not by this wrapper.
-			System.String _retVal = ocx.SendPagerMessage(sDestinationURI, sMessageText, sSubject);
-			return _retVal;
+			return ocx.SendPagerMessage(sDestinationURI, sMessageText, sSubject);
 		}
 
 		#endregion
