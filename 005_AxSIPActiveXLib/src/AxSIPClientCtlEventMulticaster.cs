@@ -16,128 +16,107 @@ namespace AxSIPActiveXLib
 
 		public virtual void OnStunSuccess()
 		{
-			System.EventArgs e = new System.EventArgs();
-			parent.RaiseOnOnStunSuccess(parent, e);
+			parent.RaiseOnOnStunSuccess(parent, new System.EventArgs());
 		}
 
 		public virtual void OnStunFailure()
 		{
-			System.EventArgs e = new System.EventArgs();
-			parent.RaiseOnOnStunFailure(parent, e);
+			parent.RaiseOnOnStunFailure(parent, new System.EventArgs());
 		}
 
 		public virtual void OnRegistrationSuccess()
 		{
-			System.EventArgs e = new System.EventArgs();
-			parent.RaiseOnOnRegistrationSuccess(parent, e);
+			parent.RaiseOnOnRegistrationSuccess(parent, new System.EventArgs());
 		}
 
 		public virtual void OnRegistrationFailure()
 		{
-			System.EventArgs e = new System.EventArgs();
-			parent.RaiseOnOnRegistrationFailure(parent, e);
+			parent.RaiseOnOnRegistrationFailure(parent, new System.EventArgs());
 		}
 
 		public virtual void OnUnregistration()
 		{
-			System.EventArgs e = new System.EventArgs();
-			parent.RaiseOnOnUnregistration(parent, e);
+			parent.RaiseOnOnUnregistration(parent, new System.EventArgs());
 		}
 
 		public virtual void OnReregistration(int nResponseCode)
 		{
-			_ISIPClientCtlEvents_OnReregistrationEvent e = new _ISIPClientCtlEvents_OnReregistrationEvent(nResponseCode);
-			parent.RaiseOnOnReregistration(parent, e);
+			parent.RaiseOnOnReregistration(parent, new _ISIPClientCtlEvents_OnReregistrationEvent(nResponseCode));
 		}
 
 		public virtual void OnAlerting(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnAlertingEvent e = new _ISIPClientCtlEvents_OnAlertingEvent(sFromURI, nLine);
-			parent.RaiseOnOnAlerting(parent, e);
+			parent.RaiseOnOnAlerting(parent, new _ISIPClientCtlEvents_OnAlertingEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnConnected(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnConnectedEvent e = new _ISIPClientCtlEvents_OnConnectedEvent(sFromURI, nLine);
-			parent.RaiseOnOnConnected(parent, e);
+			parent.RaiseOnOnConnected(parent, new _ISIPClientCtlEvents_OnConnectedEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnRedirectSuccess(int nLine)
 		{
-			_ISIPClientCtlEvents_OnRedirectSuccessEvent e = new _ISIPClientCtlEvents_OnRedirectSuccessEvent(nLine);
-			parent.RaiseOnOnRedirectSuccess(parent, e);
+			parent.RaiseOnOnRedirectSuccess(parent, new _ISIPClientCtlEvents_OnRedirectSuccessEvent(nLine));
 		}
 
 		public virtual void OnRedirectFailure(int nLine)
 		{
-			_ISIPClientCtlEvents_OnRedirectFailureEvent e = new _ISIPClientCtlEvents_OnRedirectFailureEvent(nLine);
-			parent.RaiseOnOnRedirectFailure(parent, e);
+			parent.RaiseOnOnRedirectFailure(parent, new _ISIPClientCtlEvents_OnRedirectFailureEvent(nLine));
 		}
 
 		public virtual void OnDTMF(string sFromURI, int nLine, int nSignal)
 		{
-			_ISIPClientCtlEvents_OnDTMFEvent e = new _ISIPClientCtlEvents_OnDTMFEvent(sFromURI, nLine, nSignal);
-			parent.RaiseOnOnDTMF(parent, e);
+			parent.RaiseOnOnDTMF(parent, new _ISIPClientCtlEvents_OnDTMFEvent(sFromURI, nLine, nSignal));
 		}
 
 		public virtual void OnTerminatedLine(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnTerminatedLineEvent e = new _ISIPClientCtlEvents_OnTerminatedLineEvent(sFromURI, nLine);
-			parent.RaiseOnOnTerminatedLine(parent, e);
+			parent.RaiseOnOnTerminatedLine(parent, new _ISIPClientCtlEvents_OnTerminatedLineEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnConnectingLine(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnConnectingLineEvent e = new _ISIPClientCtlEvents_OnConnectingLineEvent(sFromURI, nLine);
-			parent.RaiseOnOnConnectingLine(parent, e);
+			parent.RaiseOnOnConnectingLine(parent, new _ISIPClientCtlEvents_OnConnectingLineEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnPlayfileStop(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnPlayfileStopEvent e = new _ISIPClientCtlEvents_OnPlayfileStopEvent(sFromURI, nLine);
-			parent.RaiseOnOnPlayfileStop(parent, e);
+			parent.RaiseOnOnPlayfileStop(parent, new _ISIPClientCtlEvents_OnPlayfileStopEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnHold(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnHoldEvent e = new _ISIPClientCtlEvents_OnHoldEvent(sFromURI, nLine);
-			parent.RaiseOnOnHold(parent, e);
+			parent.RaiseOnOnHold(parent, new _ISIPClientCtlEvents_OnHoldEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnRemoteHold(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnRemoteHoldEvent e = new _ISIPClientCtlEvents_OnRemoteHoldEvent(sFromURI, nLine);
-			parent.RaiseOnOnRemoteHold(parent, e);
+			parent.RaiseOnOnRemoteHold(parent, new _ISIPClientCtlEvents_OnRemoteHoldEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnPIMIncomingMessage(string sFromURI, string sToURI, string sMessage)
 		{
-			_ISIPClientCtlEvents_OnPIMIncomingMessageEvent e = new _ISIPClientCtlEvents_OnPIMIncomingMessageEvent(sFromURI, sToURI, sMessage);
-			parent.RaiseOnOnPIMIncomingMessage(parent, e);
+			parent.RaiseOnOnPIMIncomingMessage(parent, new _ISIPClientCtlEvents_OnPIMIncomingMessageEvent(sFromURI, sToURI, sMessage));
 		}
 
 		public virtual void OnLocalMediaStarted(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnLocalMediaStartedEvent e = new _ISIPClientCtlEvents_OnLocalMediaStartedEvent(sFromURI, nLine);
-			parent.RaiseOnOnLocalMediaStarted(parent, e);
+			parent.RaiseOnOnLocalMediaStarted(parent, new _ISIPClientCtlEvents_OnLocalMediaStartedEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnLocalMediaStoped(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnLocalMediaStopedEvent e = new _ISIPClientCtlEvents_OnLocalMediaStopedEvent(sFromURI, nLine);
-			parent.RaiseOnOnLocalMediaStoped(parent, e);
+			parent.RaiseOnOnLocalMediaStoped(parent, new _ISIPClientCtlEvents_OnLocalMediaStopedEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnRemoteMediaStarted(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnRemoteMediaStartedEvent e = new _ISIPClientCtlEvents_OnRemoteMediaStartedEvent(sFromURI, nLine);
-			parent.RaiseOnOnRemoteMediaStarted(parent, e);
+			parent.RaiseOnOnRemoteMediaStarted(parent, new _ISIPClientCtlEvents_OnRemoteMediaStartedEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnRemoteMediaStoped(string sFromURI, int nLine)
 		{
-			_ISIPClientCtlEvents_OnRemoteMediaStopedEvent e = new _ISIPClientCtlEvents_OnRemoteMediaStopedEvent(sFromURI, nLine);
-			parent.RaiseOnOnRemoteMediaStoped(parent, e);
+			parent.RaiseOnOnRemoteMediaStoped(parent, new _ISIPClientCtlEvents_OnRemoteMediaStopedEvent(sFromURI, nLine));
 		}
 
 		public virtual void OnOutgoingSipRequest(string sRemoteAddress, int nRemotePort, ref string psSIPMessage)
