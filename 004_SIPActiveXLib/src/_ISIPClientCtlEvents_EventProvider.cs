@@ -32,11 +32,10 @@ namespace SIPActiveXLib
         private void Init()
         {
             IConnectionPoint pConnectionPoint = null;
-            Guid guid = new Guid(new byte[]{(byte)0x85, (byte)0x93, (byte)0x5b, (byte)0xb5, (byte)0x97, (byte)0x2a, (byte)0x61, (byte)0x47, (byte)0xbd, (byte)0xa1, (byte)0x18, (byte)0xea, (byte)0x07, (byte)0x09, (byte)0xac, (byte)0xa4});
-            // The connection point comes back through an out parameter. The cast below adds no
-            // check beyond the declared type.
+            Guid guid = new Guid(new byte[]{0x85, 0x93, 0x5b, 0xb5, 0x97, 0x2a, 0x61, 0x47, 0xbd, 0xa1, 0x18, 0xea, 0x07, 0x09, 0xac, 0xa4});
+            // The connection point comes back through an out parameter.
             m_ConnectionPointContainer.FindConnectionPoint(ref guid, out pConnectionPoint);
-            m_ConnectionPoint = (IConnectionPoint)pConnectionPoint;
+            m_ConnectionPoint = pConnectionPoint;
             // A fresh list is created together with each new connection point. After a full
             // teardown, old helpers and cookies are never reused.
             m_aEventSinkHelpers = new ArrayList();
