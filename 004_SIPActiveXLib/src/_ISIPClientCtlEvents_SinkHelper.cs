@@ -79,77 +79,77 @@ namespace SIPActiveXLib {
         /// <summary>
         /// The integer is passed through unchanged, and this class gives it no meaning.
         /// </summary>
-        public void OnReregistration(int value) {
+        public void OnReregistration(int nResponseCode) {
             if (m_OnReregistrationDelegate != null) {
-                m_OnReregistrationDelegate(value);
+                m_OnReregistrationDelegate(nResponseCode);
                 return;
             }
         }
         /// <summary>
-        /// The text and line values come straight from the control. No range check or null check is
+        /// The URI and line values come straight from the control. No range check or null check is
         /// applied to them here.
         /// </summary>
-        public void OnAlerting(string text, int line) {
+        public void OnAlerting(string sFromURI, int nLine) {
             if (m_OnAlertingDelegate != null) {
-                m_OnAlertingDelegate(text, line);
+                m_OnAlertingDelegate(sFromURI, nLine);
                 return;
             }
         }
-        public void OnConnected(string text, int line) {
+        public void OnConnected(string sFromURI, int nLine) {
             if (m_OnConnectedDelegate != null) {
-                m_OnConnectedDelegate(text, line);
+                m_OnConnectedDelegate(sFromURI, nLine);
                 return;
             }
         }
-        public void OnRedirectSuccess(int value) {
+        public void OnRedirectSuccess(int nLine) {
             if (m_OnRedirectSuccessDelegate != null) {
-                m_OnRedirectSuccessDelegate(value);
+                m_OnRedirectSuccessDelegate(nLine);
                 return;
             }
         }
-        public void OnRedirectFailure(int value) {
+        public void OnRedirectFailure(int nLine) {
             if (m_OnRedirectFailureDelegate != null) {
-                m_OnRedirectFailureDelegate(value);
+                m_OnRedirectFailureDelegate(nLine);
                 return;
             }
         }
         /// <summary>
-        /// The text, line and value arguments are forwarded in the same order they arrive, with no
+        /// The URI, line and signal arguments are forwarded in the same order they arrive, with no
         /// conversion.
         /// </summary>
-        public void OnDTMF(string text, int line, int value) {
+        public void OnDTMF(string sFromURI, int nLine, int nSignal) {
             if (m_OnDTMFDelegate != null) {
-                m_OnDTMFDelegate(text, line, value);
+                m_OnDTMFDelegate(sFromURI, nLine, nSignal);
                 return;
             }
         }
-        public void OnTerminatedLine(string text, int line) {
+        public void OnTerminatedLine(string sFromURI, int nLine) {
             if (m_OnTerminatedLineDelegate != null) {
-                m_OnTerminatedLineDelegate(text, line);
+                m_OnTerminatedLineDelegate(sFromURI, nLine);
                 return;
             }
         }
-        public void OnConnectingLine(string text, int line) {
+        public void OnConnectingLine(string sFromURI, int nLine) {
             if (m_OnConnectingLineDelegate != null) {
-                m_OnConnectingLineDelegate(text, line);
+                m_OnConnectingLineDelegate(sFromURI, nLine);
                 return;
             }
         }
-        public void OnPlayfileStop(string text, int line) {
+        public void OnPlayfileStop(string sFromURI, int nLine) {
             if (m_OnPlayfileStopDelegate != null) {
-                m_OnPlayfileStopDelegate(text, line);
+                m_OnPlayfileStopDelegate(sFromURI, nLine);
                 return;
             }
         }
-        public void OnHold(string text, int line) {
+        public void OnHold(string sFromURI, int nLine) {
             if (m_OnHoldDelegate != null) {
-                m_OnHoldDelegate(text, line);
+                m_OnHoldDelegate(sFromURI, nLine);
                 return;
             }
         }
-        public void OnRemoteHold(string text, int line) {
+        public void OnRemoteHold(string sFromURI, int nLine) {
             if (m_OnRemoteHoldDelegate != null) {
-                m_OnRemoteHoldDelegate(text, line);
+                m_OnRemoteHoldDelegate(sFromURI, nLine);
                 return;
             }
         }
@@ -163,69 +163,69 @@ namespace SIPActiveXLib {
                 return;
             }
         }
-        public void OnLocalMediaStarted(string text, int line) {
+        public void OnLocalMediaStarted(string sFromURI, int nLine) {
             if (m_OnLocalMediaStartedDelegate != null) {
-                m_OnLocalMediaStartedDelegate(text, line);
+                m_OnLocalMediaStartedDelegate(sFromURI, nLine);
                 return;
             }
         }
-        public void OnLocalMediaStoped(string text, int line) {
+        public void OnLocalMediaStoped(string sFromURI, int nLine) {
             if (m_OnLocalMediaStopedDelegate != null) {
-                m_OnLocalMediaStopedDelegate(text, line);
+                m_OnLocalMediaStopedDelegate(sFromURI, nLine);
                 return;
             }
         }
-        public void OnRemoteMediaStarted(string text, int line) {
+        public void OnRemoteMediaStarted(string sFromURI, int nLine) {
             if (m_OnRemoteMediaStartedDelegate != null) {
-                m_OnRemoteMediaStartedDelegate(text, line);
+                m_OnRemoteMediaStartedDelegate(sFromURI, nLine);
                 return;
             }
         }
-        public void OnRemoteMediaStoped(string text, int line) {
+        public void OnRemoteMediaStoped(string sFromURI, int nLine) {
             if (m_OnRemoteMediaStopedDelegate != null) {
-                m_OnRemoteMediaStopedDelegate(text, line);
+                m_OnRemoteMediaStopedDelegate(sFromURI, nLine);
                 return;
             }
         }
         /// <summary>
-        /// The result is passed by reference, so a handler can replace the string the control gets
-        /// back. With no subscriber, result keeps the value the control passed in. With several
-        /// subscribers chained, each one sees the result left by the one before it, and the last
+        /// The message is passed by reference, so a handler can replace the string the control gets
+        /// back. With no subscriber, it keeps the value the control passed in. With several
+        /// subscribers chained, each one sees the message left by the one before it, and the last
         /// assignment wins.
         /// </summary>
-        public void OnOutgoingSipRequest(string message, int line, ref string result) {
+        public void OnOutgoingSipRequest(string sRemoteAddress, int nRemotePort, ref string psSIPMessage) {
             if (m_OnOutgoingSipRequestDelegate != null) {
-                m_OnOutgoingSipRequestDelegate(message, line, ref result);
+                m_OnOutgoingSipRequestDelegate(sRemoteAddress, nRemotePort, ref psSIPMessage);
                 return;
             }
         }
         /// <summary>
         /// Same by-reference rule as OnOutgoingSipRequest: a subscriber can rewrite the response
-        /// through result. Without one, the caller's value comes back unchanged.
+        /// through psSIPMessage. Without one, the caller's value comes back unchanged.
         /// </summary>
-        public void OnOutgoingSipResponse(string message, int line, ref string result) {
+        public void OnOutgoingSipResponse(string sRemoteAddress, int nRemotePort, ref string psSIPMessage) {
             if (m_OnOutgoingSipResponseDelegate != null) {
-                m_OnOutgoingSipResponseDelegate(message, line, ref result);
+                m_OnOutgoingSipResponseDelegate(sRemoteAddress, nRemotePort, ref psSIPMessage);
                 return;
             }
         }
         /// <summary>
-        /// An incoming request can be rewritten through result. An exception thrown by a subscriber
+        /// An incoming request can be rewritten as well. An exception thrown by a subscriber
         /// is not caught here and propagates back to the caller across the COM boundary.
         /// </summary>
-        public void OnIncomingSipRequest(string message, int line, ref string result) {
+        public void OnIncomingSipRequest(string sRemoteAddress, int nRemotePort, ref string psSIPMessage) {
             if (m_OnIncomingSipRequestDelegate != null) {
-                m_OnIncomingSipRequestDelegate(message, line, ref result);
+                m_OnIncomingSipRequestDelegate(sRemoteAddress, nRemotePort, ref psSIPMessage);
                 return;
             }
         }
         /// <summary>
-        /// An incoming response can be rewritten through result, under the same rules as the other
+        /// An incoming response can be rewritten as well, under the same rules as the other
         /// three signalling callbacks.
         /// </summary>
-        public void OnIncomingSipResponse(string message, int line, ref string result) {
+        public void OnIncomingSipResponse(string sRemoteAddress, int nRemotePort, ref string psSIPMessage) {
             if (m_OnIncomingSipResponseDelegate != null) {
-                m_OnIncomingSipResponseDelegate(message, line, ref result);
+                m_OnIncomingSipResponseDelegate(sRemoteAddress, nRemotePort, ref psSIPMessage);
                 return;
             }
         }
