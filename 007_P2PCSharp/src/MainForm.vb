@@ -28,15 +28,13 @@ Public Class MainForm
         Dim user As String = _axSIPClientCtl.URLGetUserName(remoteURI)
         Dim host As String = _axSIPClientCtl.URLGetHost(remoteURI)
         Dim port As Integer = _axSIPClientCtl.URLGetPort(remoteURI)
-        Dim key As String = String.Format("{0}@{1}:{2}", user, host, port)
-        Return key
+        Return String.Format("{0}@{1}:{2}", user, host, port)
     End Function
 
     Private Function ShowPagerForm(isOffline As Boolean, remoteURI As String) As PagerForm
         Dim key As String = GetPagerKey(remoteURI)
-        Dim isNew As Boolean = Not _pagerForms.ContainsKey(key)
         Dim pagerForm As PagerForm
-        If isNew Then
+        If Not _pagerForms.ContainsKey(key) Then
             pagerForm = New PagerForm(Me)
             _pagerForms.Add(key, pagerForm)
         Else
@@ -57,8 +55,7 @@ Public Class MainForm
     End Function
 
     Private Function GetSipUri() As String
-        Dim uri As String = _sipUri.Text
-        Return uri
+        Return _sipUri.Text
     End Function
 
     Friend Sub RemovePagerForm(pagerForm As PagerForm)

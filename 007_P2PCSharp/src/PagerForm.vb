@@ -50,8 +50,7 @@ Public Class PagerForm
             Me.Close()
         ElseIf e.KeyCode = Keys.Enter AndAlso e.Control Then
             ' Drops the line break that the Enter key typed.
-            Dim message As String = Me._message.Text
-            SendMessage(Me._destinationURI.Text, message.TrimEnd(ControlChars.Cr, ControlChars.Lf))
+            SendMessage(Me._destinationURI.Text, Me._message.Text.TrimEnd(ControlChars.Cr, ControlChars.Lf))
         End If
     End Sub
 End Class

@@ -91,11 +91,8 @@ Public Class MainForm
 
     REM get full SIP URI
     Private Function GetSipUri() As String
-        Dim sipUri As String
-
         ' The text is returned as typed; an empty box is passed on as is.
-        sipUri = TbSipUri.Text
-        Return sipUri
+        Return TbSipUri.Text
     End Function
 
     REM called by PagerForm when closing
