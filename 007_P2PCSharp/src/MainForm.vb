@@ -594,7 +594,6 @@ Public Class MainForm
     End Sub
 
     Public Sub AxSIPClientCtl_OnConnected(sender As Object, e As _ISIPClientCtlEvents_OnConnectedEvent)
-        Dim item As ListViewItem = Me._incomingCalls.Items(e.nLine)
         SetLineStatus(e.nLine, "Connected", e.sFromURI)
         SetStatus("Connected", e.sFromURI)
         UpdateCallButtons()

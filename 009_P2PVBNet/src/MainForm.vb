@@ -770,9 +770,6 @@ Public Class MainForm
     End Sub
 
     Private Sub AxSIPClientCtl_OnConnected(ByVal sender As Object, ByVal e As _ISIPClientCtlEvents_OnConnectedEvent) Handles AxSIPClientCtl.OnConnected
-        Dim lvi As ListViewItem
-        lvi = LvIncomingCalls.Items(e.nLine)
-
         Dim message As String = "Connected"
 
         SetLineStatus(e.nLine, message, e.sFromURI)
