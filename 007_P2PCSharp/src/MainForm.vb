@@ -11,9 +11,9 @@ Public Class MainForm
         InitializeComponent()
         ' This runs before any Initialize, so only the local IP and port are usable at first.
         UpdateControls()
-        For number As Integer = 0 To _axSIPClientCtl.LocalIPsCount - 1
-            Dim localIP As String = _axSIPClientCtl.get_LocalIP(number)
-            Dim networkAdapter As String = _axSIPClientCtl.get_NetworkAdapter(number)
+        For i As Integer = 0 To _axSIPClientCtl.LocalIPsCount - 1
+            Dim localIP As String = _axSIPClientCtl.get_LocalIP(i)
+            Dim networkAdapter As String = _axSIPClientCtl.get_NetworkAdapter(i)
             Me._localIP.Items.Add(String.Format("{0} / {1}", localIP, networkAdapter))
         Next
         ' This assumes the control reports at least one local address to select.
@@ -135,13 +135,13 @@ Public Class MainForm
             Me._btnHold.Enabled = True
             Me._btnTransfer.Enabled = True
             Dim lineNo As Integer = Me._incomingCalls.SelectedIndices(0)
-            Dim cs As CallState = _axSIPClientCtl.get_CallState(lineNo)
-            If cs = CallState.CP_IDLE Then
+            Dim state As CallState = _axSIPClientCtl.get_CallState(lineNo)
+            If state = CallState.CP_IDLE Then
                 Me._btnDial.Enabled = True
                 Me._btnHangup.Enabled = False
                 Me._btnDial.Text = "Dial"
                 Me._btnHangup.Text = "Cancel"
-            ElseIf cs = CallState.CP_OFFERING Then
+            ElseIf state = CallState.CP_OFFERING Then
                 Me._btnHangup.Enabled = True
                 Me._btnDial.Enabled = True
                 Me._btnDial.Text = "Accept"
@@ -152,9 +152,9 @@ Public Class MainForm
                 Me._btnDial.Text = "Dial"
                 ' An initialising call shows "Cancel", but the click still calls Disconnect like
                 ' "Hang Up".
-                Me._btnHangup.Text = If(cs = CallState.CP_INITIALISING, "Cancel", "Hang Up")
+                Me._btnHangup.Text = If(state = CallState.CP_INITIALISING, "Cancel", "Hang Up")
             End If
-            If cs <> CallState.CP_HOLD AndAlso cs <> CallState.CP_NA_HOLD Then
+            If state <> CallState.CP_HOLD AndAlso state <> CallState.CP_NA_HOLD Then
                 Me._btnHold.Text = "Hold"
             Else
                 Me._btnHold.Text = "Un Hold"
@@ -210,13 +210,13 @@ Public Class MainForm
 
                 ' One row per line in order, so the row index equals the line number.
                 ' SetLineStatus and the event handlers index Items with e.nLine and rely on this.
-                For number As Integer = 0 To _axSIPClientCtl.MaxPhoneLines - 1
+                For i As Integer = 0 To _axSIPClientCtl.MaxPhoneLines - 1
                     ' The sub-items line up with the columns: 0 is the conference checkbox, 1 is
                     ' the line number, 2 is the status and 3 is the remote URI. SetLineStatus
                     ' finds them by column DisplayIndex, so these positions and the column order
                     ' must stay in step.
                     Dim item As ListViewItem = Me._incomingCalls.Items.Add(String.Empty)
-                    item.SubItems.Add(number.ToString())
+                    item.SubItems.Add(i.ToString())
                     item.SubItems.Add("Free")
                     item.SubItems.Add("")
                 Next
@@ -472,11 +472,11 @@ Public Class MainForm
     ''' set without calling the control.
     ''' </summary>
     Public Sub LvIncomingCalls_ItemChecked(sender As Object, e As ItemCheckedEventArgs)
-        Dim cs As CallState = _axSIPClientCtl.get_CallState(e.Item.Index)
-        If e.Item.Checked AndAlso (cs = CallState.CP_CONNECTED OrElse cs = CallState.CP_HOLD OrElse cs = CallState.CP_NA_HOLD) Then
+        Dim state As CallState = _axSIPClientCtl.get_CallState(e.Item.Index)
+        If e.Item.Checked AndAlso (state = CallState.CP_CONNECTED OrElse state = CallState.CP_HOLD OrElse state = CallState.CP_NA_HOLD) Then
             _axSIPClientCtl.PhoneLine = e.Item.Index
             _axSIPClientCtl.ConferenceJoin()
-        ElseIf Not e.Item.Checked AndAlso cs = CallState.CP_CONFERENCE Then
+        ElseIf Not e.Item.Checked AndAlso state = CallState.CP_CONFERENCE Then
             _axSIPClientCtl.PhoneLine = e.Item.Index
             _axSIPClientCtl.ConferenceRemove()
         End If
