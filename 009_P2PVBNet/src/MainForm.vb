@@ -23,15 +23,15 @@ Public Class MainForm
         REM Init drop down with list of Local IPs
         Dim localIpsCount As Integer = AxSIPClientCtl.LocalIPsCount
         Dim localIP As String
-        Dim newtorkAdapter As String
+        Dim networkAdapter As String
 
         ' Index i here must line up with LocalIP(i), because BtnInitialize maps
         ' CbLocalIP.SelectedIndex back through LocalIP. With no adapters the list stays empty, and
         ' selecting index 0 below throws.
         For i As Integer = 0 To localIpsCount - 1
             localIP = AxSIPClientCtl.get_LocalIP(i)
-            newtorkAdapter = AxSIPClientCtl.get_NetworkAdapter(i)
-            CbLocalIP.Items.Add(String.Format("{0} / {1}", localIP, newtorkAdapter))
+            networkAdapter = AxSIPClientCtl.get_NetworkAdapter(i)
+            CbLocalIP.Items.Add(String.Format("{0} / {1}", localIP, networkAdapter))
         Next
 
         REM select by default the first item of drop down list
@@ -314,8 +314,8 @@ Public Class MainForm
                 LvIncomingCalls.Items.Clear()
                 ' Last line index: with 8 lines this is 7, so the loop adds rows 0 to 7. Row index
                 ' equals SDK line number everywhere else.
-                Dim itemsCount As Integer = AxSIPClientCtl.MaxPhoneLines - 1
-                For i As Integer = 0 To itemsCount
+                Dim lastLineNo As Integer = AxSIPClientCtl.MaxPhoneLines - 1
+                For i As Integer = 0 To lastLineNo
                     Dim item As ListViewItem
 
                     item = LvIncomingCalls.Items.Add(String.Empty)
