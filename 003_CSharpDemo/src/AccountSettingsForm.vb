@@ -36,19 +36,19 @@ Public Class AccountSettingsForm
     End Sub
 
     Private Sub UpdateControls()
-        Dim isEnabled As Boolean = CSharpDemo.MainForm.Default.AxSIPClientCtl.IsInitialized
+        Dim isInitialized As Boolean = CSharpDemo.MainForm.Default.AxSIPClientCtl.IsInitialized
 
-        TbUserID.Enabled = Not isEnabled
-        TbLoginID.Enabled = Not isEnabled
-        TbPassword.Enabled = Not isEnabled
-        TbSIPProxy.Enabled = Not isEnabled
-        TbOutboundProxy.Enabled = Not isEnabled
-        TbRealm.Enabled = Not isEnabled
-        TbDisplayName.Enabled = Not isEnabled
-        TbListenIP.Enabled = Not isEnabled
-        TbListenPort.Enabled = Not isEnabled
-        CbTransportType.Enabled = Not isEnabled
-        ChkAutoRegister.Enabled = Not isEnabled
+        TbUserID.Enabled = Not isInitialized
+        TbLoginID.Enabled = Not isInitialized
+        TbPassword.Enabled = Not isInitialized
+        TbSIPProxy.Enabled = Not isInitialized
+        TbOutboundProxy.Enabled = Not isInitialized
+        TbRealm.Enabled = Not isInitialized
+        TbDisplayName.Enabled = Not isInitialized
+        TbListenIP.Enabled = Not isInitialized
+        TbListenPort.Enabled = Not isInitialized
+        CbTransportType.Enabled = Not isInitialized
+        ChkAutoRegister.Enabled = Not isInitialized
     End Sub
 
     Friend Shared Sub ApplyNATSettings(ByVal mainForm As MainForm)

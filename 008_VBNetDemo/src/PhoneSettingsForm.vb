@@ -44,13 +44,13 @@ Public Class PhoneSettingsForm
     End Sub
     Private Sub UpdateControls()
         ' Call options lock until the phone is initialized; logging locks once it is.
-        Dim Enabled As Boolean = Me.OwnerMainForm.AxSIPClientCtl.IsInitialized
-        ChkPlayRingtone.Enabled = Enabled
-        TbRingtoneFile.Enabled = Enabled
-        ChkDND.Enabled = Enabled
-        TbForwardURI.Enabled = Enabled
-        TbKeepaliveInterval.Enabled = Enabled
-        ChkEnableLogging.Enabled = Not Enabled
+        Dim initialized As Boolean = Me.OwnerMainForm.AxSIPClientCtl.IsInitialized
+        ChkPlayRingtone.Enabled = initialized
+        TbRingtoneFile.Enabled = initialized
+        ChkDND.Enabled = initialized
+        TbForwardURI.Enabled = initialized
+        TbKeepaliveInterval.Enabled = initialized
+        ChkEnableLogging.Enabled = Not initialized
     End Sub
     Private Sub BtnRingtoneBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnRingtoneBrowse.Click
         Dim DialogResult As DialogResult = OfdOpenRingtoneFile.ShowDialog
