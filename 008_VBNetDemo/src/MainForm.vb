@@ -368,11 +368,11 @@ Public Class MainForm
 
                 ' This is the last device index, not the count. With OutDevNum = 3 the loop runs i
                 ' = 0, 1, 2.
-                Dim outDevCount As Integer = AxSIPClientCtl.OutDevNum - 1
+                Dim lastOutDevIndex As Integer = AxSIPClientCtl.OutDevNum - 1
                 Dim sChosenOutDevName As String = AxSIPClientCtl.OutputDeviceName
                 Dim speakerIndex As Integer = 0
 
-                For i As Integer = 0 To outDevCount
+                For i As Integer = 0 To lastOutDevIndex
 
                     Dim sOutDevName As String = AxSIPClientCtl.GetOutDevName(i)
                     Dim numIndex As Integer = CbSpeakerDevice.Items.Add(sOutDevName)
@@ -394,11 +394,11 @@ Public Class MainForm
                 CbMicrophoneDevice.Items.Clear()
 
                 ' This is the last index, as for the speaker list.
-                Dim inDevCount As Integer = AxSIPClientCtl.InDevNum - 1
+                Dim lastInDevIndex As Integer = AxSIPClientCtl.InDevNum - 1
                 Dim sChosenInDevName As String = AxSIPClientCtl.InputDeviceName
                 Dim microphoneIndex As Integer = 0
 
-                For i As Integer = 0 To inDevCount
+                For i As Integer = 0 To lastInDevIndex
 
                     Dim sInDevName As String = AxSIPClientCtl.GetInDevName(i)
                     Dim numIndex As Integer = CbMicrophoneDevice.Items.Add(sInDevName)
