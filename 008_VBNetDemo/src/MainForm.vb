@@ -356,11 +356,11 @@ Public Class MainForm
                 For i As Integer = 0 To AxSIPClientCtl.VoiceCodecCount - 1
 
                     Dim codec As String = AxSIPClientCtl.GetVoiceCodecName(i)
-                    Dim numIndex As Integer = LbCodecs.Items.Add(codec)
+                    Dim index As Integer = LbCodecs.Items.Add(codec)
 
                     ' Every codec starts selected. Each Add raises LbCodecs_SelectedIndexChanged,
                     ' which pushes the current selection to the control.
-                    LbCodecs.SelectedIndices.Add(numIndex)
+                    LbCodecs.SelectedIndices.Add(index)
 
                 Next
 
@@ -375,11 +375,11 @@ Public Class MainForm
                 For i As Integer = 0 To lastOutDevIndex
 
                     Dim sOutDevName As String = AxSIPClientCtl.GetOutDevName(i)
-                    Dim numIndex As Integer = CbSpeakerDevice.Items.Add(sOutDevName)
+                    Dim index As Integer = CbSpeakerDevice.Items.Add(sOutDevName)
 
                     ' Devices are matched by name. If none matches, index 0 is kept.
                     If (sOutDevName = sChosenOutDevName) Then
-                        speakerIndex = numIndex
+                        speakerIndex = index
                     End If
 
                 Next
@@ -401,10 +401,10 @@ Public Class MainForm
                 For i As Integer = 0 To lastInDevIndex
 
                     Dim sInDevName As String = AxSIPClientCtl.GetInDevName(i)
-                    Dim numIndex As Integer = CbMicrophoneDevice.Items.Add(sInDevName)
+                    Dim index As Integer = CbMicrophoneDevice.Items.Add(sInDevName)
 
                     If (sInDevName = sChosenInDevName) Then
-                        microphoneIndex = numIndex
+                        microphoneIndex = index
                     End If
 
                 Next
