@@ -41,11 +41,11 @@ Public Class SelectLineForm
         If Me.DestinationLine = SourceLineIndex Then
             BtnTransfer.Enabled = False
         Else
-            Dim CallState As CallState
-            CallState = SipClient.get_CallState(Me.DestinationLine)
-            If CallState = CallState.CallState_Ringing = True Or _
-                CallState = CallState.CallState_Talking = True Or _
-                CallState = CallState.CallState_Held = True Then
+            Dim lineState As CallState
+            lineState = SipClient.get_CallState(Me.DestinationLine)
+            If lineState = CallState.CallState_Ringing = True Or _
+                lineState = CallState.CallState_Talking = True Or _
+                lineState = CallState.CallState_Held = True Then
                 BtnTransfer.Enabled = True
             Else
                 BtnTransfer.Enabled = False
