@@ -1129,7 +1129,6 @@ Public Class MainForm
    ''' Connected event
    ''' </summary>
    Public Sub AxSIPClientCtl_OnConnected(ByVal sender As System.Object, ByVal e As AxSIPActiveXLib._ISIPClientCtlEvents_OnConnectedEvent)
-      Dim item As ListViewItem = LvIncomingCalls.Items(e.nLine)
       Dim status As String = "Connected"
       SetLineStatus(e.nLine, status, e.sFromURI)
       SetStatus(status, e.sFromURI)

@@ -1223,7 +1223,6 @@ Public Class MainForm
     End Sub
 
     Private Sub AxSIPClientCtl_OnConnected(ByVal sender As System.Object, ByVal e As AxSIPActiveXLib._ISIPClientCtlEvents_OnConnectedEvent) Handles AxSIPClientCtl.OnConnected
-        Dim item As ListViewItem = LvIncomingCalls.Items(e.nLine)
         Dim statusMessage As String = "Connected"
         SetLineStatus(e.nLine, statusMessage, e.sFromURI)
         SetStatus(statusMessage, e.sFromURI)
