@@ -103,10 +103,9 @@ Public Class MainForm
       ' Windows are keyed by the AOR the control derives from the URI, so there is at most one
       ' chat window per AOR rather than one per exact URI string.
       Dim remoteAOR As String = AxSIPClientCtl.URLGetAOR(RemoteURI)
-      Dim showForm As Boolean = (PagerForms.ContainsKey(remoteAOR) = False)
 
       Dim pagerForm As PagerForm
-      If showForm = False Then
+      If PagerForms.ContainsKey(remoteAOR) Then
          pagerForm = PagerForms(remoteAOR)
       Else
          pagerForm = New PagerForm(Me)
@@ -157,8 +156,7 @@ Public Class MainForm
       ' The subitem index is taken from the column's display position. Subitem order in every row
       ' must therefore match the designer column order: conference checkbox, #, status, remote
       ' URI, codec.
-      Dim iSubItem As Integer = ChStatus.DisplayIndex
-      item.SubItems(iSubItem).Text = message
+      item.SubItems(ChStatus.DisplayIndex).Text = message
    End Sub
 
    ''' <summary>
@@ -176,8 +174,7 @@ Public Class MainForm
    Private Sub UpdateCodecColumn(ByVal lineNo As Integer)
       Dim codecName As String = AxSIPClientCtl.get_NegotiatedCodecName(lineNo)
       Dim item As ListViewItem = LvIncomingCalls.Items(lineNo)
-      Dim iSubItem As Integer = ChCodec.DisplayIndex
-      item.SubItems(iSubItem).Text = codecName
+      item.SubItems(ChCodec.DisplayIndex).Text = codecName
    End Sub
 
    ''' <summary>
@@ -355,8 +352,7 @@ Public Class MainForm
 
             ' Populate codecs
             LbCodecs.Items.Clear()
-            Dim iCodecMin As Integer = 0
-            For i = iCodecMin To AxSIPClientCtl.VoiceCodecCount - 1
+            For i = 0 To AxSIPClientCtl.VoiceCodecCount - 1
                Dim codecName As String = AxSIPClientCtl.GetVoiceCodecName(i)
                ' Each Add to SelectedIndices raises LbCodecs_SelectedIndexChanged, which resyncs
                ' the control's codec selection with the list built so far.
