@@ -1148,8 +1148,7 @@ Public Class MainForm
 
             AxSIPClientCtl.DeselectAllVoiceCodecs()
 
-            For Each selectedItem As Object In LbCodecs.SelectedIndices
-                Dim selectedIndex As Integer = CInt(selectedItem)
+            For Each selectedIndex As Integer In LbCodecs.SelectedIndices
                 AxSIPClientCtl.SelectVoiceCodec(selectedIndex)
             Next
 
