@@ -99,12 +99,12 @@ Partial Class AccountSettingsForm
         '
         'TbRealm
         '
-        Me.TbRealm.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.Settings.Default, "Realm", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.TbRealm.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.MySettings.Default, "Realm", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.TbRealm.Location = New System.Drawing.Point(78, 123)
         Me.TbRealm.Name = "TbRealm"
         Me.TbRealm.Size = New System.Drawing.Size(100, 20)
         Me.TbRealm.TabIndex = 17
-        Me.TbRealm.Text = Global.CSharpDemo.My.Settings.Default.Realm
+        Me.TbRealm.Text = Global.CSharpDemo.My.MySettings.Default.Realm
         '
         'LblRealm
         '
@@ -117,12 +117,12 @@ Partial Class AccountSettingsForm
         '
         'TbLoginID
         '
-        Me.TbLoginID.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.Settings.Default, "LoginID", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.TbLoginID.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.MySettings.Default, "LoginID", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.TbLoginID.Location = New System.Drawing.Point(78, 97)
         Me.TbLoginID.Name = "TbLoginID"
         Me.TbLoginID.Size = New System.Drawing.Size(100, 20)
         Me.TbLoginID.TabIndex = 13
-        Me.TbLoginID.Text = Global.CSharpDemo.My.Settings.Default.LoginID
+        Me.TbLoginID.Text = Global.CSharpDemo.My.MySettings.Default.LoginID
         '
         'LblLoginID
         '
@@ -135,12 +135,12 @@ Partial Class AccountSettingsForm
         '
         'TbDisplayName
         '
-        Me.TbDisplayName.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.Settings.Default, "DisplayName", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.TbDisplayName.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.MySettings.Default, "DisplayName", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.TbDisplayName.Location = New System.Drawing.Point(269, 97)
         Me.TbDisplayName.Name = "TbDisplayName"
         Me.TbDisplayName.Size = New System.Drawing.Size(100, 20)
         Me.TbDisplayName.TabIndex = 15
-        Me.TbDisplayName.Text = Global.CSharpDemo.My.Settings.Default.DisplayName
+        Me.TbDisplayName.Text = Global.CSharpDemo.My.MySettings.Default.DisplayName
         '
         'LblDisplayName
         '
@@ -153,12 +153,12 @@ Partial Class AccountSettingsForm
         '
         'TbRegisterExpiration
         '
-        Me.TbRegisterExpiration.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.Settings.Default, "RegisterExpiration", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.TbRegisterExpiration.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.MySettings.Default, "RegisterExpiration", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.TbRegisterExpiration.Location = New System.Drawing.Point(269, 123)
         Me.TbRegisterExpiration.Name = "TbRegisterExpiration"
         Me.TbRegisterExpiration.Size = New System.Drawing.Size(100, 20)
         Me.TbRegisterExpiration.TabIndex = 19
-        Me.TbRegisterExpiration.Text = Global.CSharpDemo.My.Settings.Default.RegisterExpiration
+        Me.TbRegisterExpiration.Text = Global.CSharpDemo.My.MySettings.Default.RegisterExpiration
         '
         'LblRegisterExpiration
         '
@@ -196,7 +196,7 @@ Partial Class AccountSettingsForm
         Me.TbOutboundProxy.Name = "TbOutboundProxy"
         Me.TbOutboundProxy.Size = New System.Drawing.Size(100, 20)
         Me.TbOutboundProxy.TabIndex = 7
-        Me.TbOutboundProxy.Text = Global.CSharpDemo.My.Settings.Default.OutboundProxy
+        Me.TbOutboundProxy.Text = Global.CSharpDemo.My.MySettings.Default.OutboundProxy
         '
         'LblOutboundProxy
         '
@@ -213,7 +213,7 @@ Partial Class AccountSettingsForm
         Me.TbListenPort.Name = "TbListenPort"
         Me.TbListenPort.Size = New System.Drawing.Size(100, 20)
         Me.TbListenPort.TabIndex = 11
-        Me.TbListenPort.Text = Global.CSharpDemo.My.Settings.Default.ListenPort
+        Me.TbListenPort.Text = Global.CSharpDemo.My.MySettings.Default.ListenPort
         '
         'LblListenPort
         '
@@ -231,7 +231,7 @@ Partial Class AccountSettingsForm
         Me.TbListenIP.Name = "TbListenIP"
         Me.TbListenIP.Size = New System.Drawing.Size(100, 20)
         Me.TbListenIP.TabIndex = 9
-        Me.TbListenIP.Text = Global.CSharpDemo.My.Settings.Default.ListenIP
+        Me.TbListenIP.Text = Global.CSharpDemo.My.MySettings.Default.ListenIP
         '
         'LblListenIP
         '
@@ -250,7 +250,7 @@ Partial Class AccountSettingsForm
         Me.TbSIPProxy.Name = "TbSIPProxy"
         Me.TbSIPProxy.Size = New System.Drawing.Size(100, 20)
         Me.TbSIPProxy.TabIndex = 3
-        Me.TbSIPProxy.Text = Global.CSharpDemo.My.Settings.Default.SIPProxy
+        Me.TbSIPProxy.Text = Global.CSharpDemo.My.MySettings.Default.SIPProxy
         '
         'LblSIPProxy
         '
@@ -270,7 +270,7 @@ Partial Class AccountSettingsForm
         Me.TbPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.TbPassword.Size = New System.Drawing.Size(100, 20)
         Me.TbPassword.TabIndex = 5
-        Me.TbPassword.Text = Global.CSharpDemo.My.Settings.Default.Password
+        Me.TbPassword.Text = Global.CSharpDemo.My.MySettings.Default.Password
         '
         'LblPassword
         '
@@ -284,13 +284,13 @@ Partial Class AccountSettingsForm
         '
         'TbUserID
         '
-        Me.TbUserID.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.Settings.Default, "UserID", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.TbUserID.DataBindings.Add(New System.Windows.Forms.Binding("Text", Global.CSharpDemo.My.MySettings.Default, "UserID", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.TbUserID.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.TbUserID.Location = New System.Drawing.Point(78, 19)
         Me.TbUserID.Name = "TbUserID"
         Me.TbUserID.Size = New System.Drawing.Size(100, 20)
         Me.TbUserID.TabIndex = 1
-        Me.TbUserID.Text = Global.CSharpDemo.My.Settings.Default.UserID
+        Me.TbUserID.Text = Global.CSharpDemo.My.MySettings.Default.UserID
         '
         'LblUserID
         '
@@ -369,7 +369,7 @@ Partial Class AccountSettingsForm
         Me.TbNatPassword.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.TbNatPassword.Size = New System.Drawing.Size(100, 20)
         Me.TbNatPassword.TabIndex = 7
-        Me.TbNatPassword.Text = Global.CSharpDemo.My.Settings.Default.NatPassword
+        Me.TbNatPassword.Text = Global.CSharpDemo.My.MySettings.Default.NatPassword
         '
         'LblNatPassword
         '
@@ -386,7 +386,7 @@ Partial Class AccountSettingsForm
         Me.TbNatUsername.Name = "TbNatUsername"
         Me.TbNatUsername.Size = New System.Drawing.Size(100, 20)
         Me.TbNatUsername.TabIndex = 5
-        Me.TbNatUsername.Text = Global.CSharpDemo.My.Settings.Default.NatUsername
+        Me.TbNatUsername.Text = Global.CSharpDemo.My.MySettings.Default.NatUsername
         '
         'LblNatUsername
         '
@@ -400,7 +400,7 @@ Partial Class AccountSettingsForm
         'ChkICE
         '
         Me.ChkICE.AutoSize = True
-        Me.ChkICE.Checked = Global.CSharpDemo.My.Settings.Default.ICE
+        Me.ChkICE.Checked = Global.CSharpDemo.My.MySettings.Default.ICE
         Me.ChkICE.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ChkICE.Location = New System.Drawing.Point(78, 79)
         Me.ChkICE.Name = "ChkICE"
@@ -415,7 +415,7 @@ Partial Class AccountSettingsForm
         Me.TbNatPort.Name = "TbNatPort"
         Me.TbNatPort.Size = New System.Drawing.Size(100, 20)
         Me.TbNatPort.TabIndex = 3
-        Me.TbNatPort.Text = Global.CSharpDemo.My.Settings.Default.NatPort
+        Me.TbNatPort.Text = Global.CSharpDemo.My.MySettings.Default.NatPort
         '
         'LblNatPort
         '
@@ -433,7 +433,7 @@ Partial Class AccountSettingsForm
         Me.TbNatServer.Name = "TbNatServer"
         Me.TbNatServer.Size = New System.Drawing.Size(100, 20)
         Me.TbNatServer.TabIndex = 1
-        Me.TbNatServer.Text = Global.CSharpDemo.My.Settings.Default.NatServer
+        Me.TbNatServer.Text = Global.CSharpDemo.My.MySettings.Default.NatServer
         '
         'LblNatServer
         '
@@ -448,7 +448,7 @@ Partial Class AccountSettingsForm
         'ChkAutoRegister
         '
         Me.ChkAutoRegister.AutoSize = True
-        Me.ChkAutoRegister.Checked = Global.CSharpDemo.My.Settings.Default.AutoRegister
+        Me.ChkAutoRegister.Checked = Global.CSharpDemo.My.MySettings.Default.AutoRegister
         Me.ChkAutoRegister.CheckState = System.Windows.Forms.CheckState.Checked
         Me.ChkAutoRegister.Location = New System.Drawing.Point(12, 308)
         Me.ChkAutoRegister.Name = "ChkAutoRegister"

@@ -13,26 +13,26 @@ Public Class AccountSettingsForm
         ' stays editable.
         UpdateControls()
 
-        TbUserID.Text = My.Settings.Default.UserID
-        TbLoginID.Text = My.Settings.Default.LoginID
-        TbPassword.Text = My.Settings.Default.Password
-        TbSIPProxy.Text = My.Settings.Default.SIPProxy
-        TbDisplayName.Text = My.Settings.Default.DisplayName
-        TbOutboundProxy.Text = My.Settings.Default.OutboundProxy
-        TbRealm.Text = My.Settings.Default.Realm
-        TbListenIP.Text = My.Settings.Default.ListenIP
-        TbListenPort.Text = My.Settings.Default.ListenPort
+        TbUserID.Text = My.Settings.UserID
+        TbLoginID.Text = My.Settings.LoginID
+        TbPassword.Text = My.Settings.Password
+        TbSIPProxy.Text = My.Settings.SIPProxy
+        TbDisplayName.Text = My.Settings.DisplayName
+        TbOutboundProxy.Text = My.Settings.OutboundProxy
+        TbRealm.Text = My.Settings.Realm
+        TbListenIP.Text = My.Settings.ListenIP
+        TbListenPort.Text = My.Settings.ListenPort
         ' Index 0 is UDP and 1 is TCP, in the order of the designer's item list.
-        CbTransportType.SelectedIndex = My.Settings.Default.TransportType
-        ChkAutoRegister.Checked = My.Settings.Default.AutoRegister
-        TbNatServer.Text = My.Settings.Default.NatServer
-        TbNatPort.Text = My.Settings.Default.NatPort
-        TbNatUsername.Text = My.Settings.Default.NatUsername
-        TbNatPassword.Text = My.Settings.Default.NatPassword
+        CbTransportType.SelectedIndex = My.Settings.TransportType
+        ChkAutoRegister.Checked = My.Settings.AutoRegister
+        TbNatServer.Text = My.Settings.NatServer
+        TbNatPort.Text = My.Settings.NatPort
+        TbNatUsername.Text = My.Settings.NatUsername
+        TbNatPassword.Text = My.Settings.NatPassword
         ' Assigning the index raises CbNatType_SelectedIndexChanged, which sets whether the NAT
         ' credential boxes are enabled.
-        CbNatType.SelectedIndex = My.Settings.Default.NatType
-        ChkICE.Checked = My.Settings.Default.ICE
+        CbNatType.SelectedIndex = My.Settings.NatType
+        ChkICE.Checked = My.Settings.ICE
     End Sub
 
     Private Sub UpdateControls()
@@ -53,16 +53,16 @@ Public Class AccountSettingsForm
 
     Friend Shared Sub ApplyNATSettings(ByVal mainForm As MainForm)
         ' Index 0 is STUN; any other value is treated as TURN.
-        If My.Settings.Default.NatType = 0 Then
+        If My.Settings.NatType = 0 Then
 
             ' 3478 is used when the port setting is empty; a non-numeric value makes
             ' Convert.ToInt32 throw FormatException.
             Dim natPort As Integer = 3478
-            If My.Settings.Default.NatPort.Length > 0 Then
-                natPort = Convert.ToInt32(My.Settings.Default.NatPort)
+            If My.Settings.NatPort.Length > 0 Then
+                natPort = Convert.ToInt32(My.Settings.NatPort)
             End If
 
-            Dim natServer As String = My.Settings.Default.NatServer
+            Dim natServer As String = My.Settings.NatServer
             ' An empty server name turns STUN off instead of enabling it.
             If natServer.Length > 0 Then
                 CSharpDemo.MainForm.Default.AxSIPClientCtl.EnableSTUN(natServer, natPort)
@@ -74,13 +74,13 @@ Public Class AccountSettingsForm
         Else
 
             Dim natPort As Integer = 3478
-            If My.Settings.Default.NatPort.Length > 0 Then
-                natPort = Convert.ToInt32(My.Settings.Default.NatPort)
+            If My.Settings.NatPort.Length > 0 Then
+                natPort = Convert.ToInt32(My.Settings.NatPort)
             End If
 
-            Dim turnIP As String = My.Settings.Default.NatServer
+            Dim turnIP As String = My.Settings.NatServer
             If turnIP.Length > 0 Then
-                CSharpDemo.MainForm.Default.AxSIPClientCtl.EnableTURN(turnIP, natPort, My.Settings.Default.NatUsername, My.Settings.Default.NatPassword)
+                CSharpDemo.MainForm.Default.AxSIPClientCtl.EnableTURN(turnIP, natPort, My.Settings.NatUsername, My.Settings.NatPassword)
                 mainForm.SetStatus("TURN enabled", turnIP)
             Else
                 CSharpDemo.MainForm.Default.AxSIPClientCtl.DisableTURN()
@@ -104,25 +104,25 @@ Public Class AccountSettingsForm
     Public Sub BtnOK_Click(ByVal sender As Object, ByVal e As EventArgs)
         Try
             ' Save changes
-            My.Settings.Default.NatServer = TbNatServer.Text
-            My.Settings.Default.NatPort = TbNatPort.Text
-            My.Settings.Default.NatUsername = TbNatUsername.Text
-            My.Settings.Default.NatPassword = TbNatPassword.Text
-            My.Settings.Default.NatType = CbNatType.SelectedIndex
-            My.Settings.Default.ICE = ChkICE.Checked
+            My.Settings.NatServer = TbNatServer.Text
+            My.Settings.NatPort = TbNatPort.Text
+            My.Settings.NatUsername = TbNatUsername.Text
+            My.Settings.NatPassword = TbNatPassword.Text
+            My.Settings.NatType = CbNatType.SelectedIndex
+            My.Settings.ICE = ChkICE.Checked
 
             ' No reason to do this since it does not get applied until the control is initialized.
-            My.Settings.Default.LoginID = TbLoginID.Text
-            My.Settings.Default.UserID = TbUserID.Text
-            My.Settings.Default.Password = TbPassword.Text
-            My.Settings.Default.SIPProxy = TbSIPProxy.Text
-            My.Settings.Default.OutboundProxy = TbOutboundProxy.Text
-            My.Settings.Default.DisplayName = TbDisplayName.Text
+            My.Settings.LoginID = TbLoginID.Text
+            My.Settings.UserID = TbUserID.Text
+            My.Settings.Password = TbPassword.Text
+            My.Settings.SIPProxy = TbSIPProxy.Text
+            My.Settings.OutboundProxy = TbOutboundProxy.Text
+            My.Settings.DisplayName = TbDisplayName.Text
 
-            My.Settings.Default.ListenIP = TbListenIP.Text
-            My.Settings.Default.ListenPort = TbListenPort.Text
-            My.Settings.Default.TransportType = CbTransportType.SelectedIndex
-            My.Settings.Default.AutoRegister = ChkAutoRegister.Checked
+            My.Settings.ListenIP = TbListenIP.Text
+            My.Settings.ListenPort = TbListenPort.Text
+            My.Settings.TransportType = CbTransportType.SelectedIndex
+            My.Settings.AutoRegister = ChkAutoRegister.Checked
 
             ' The NAT values must be stored before this call, because ApplyNATSettings reads
             ' My.Settings, not the text boxes. It comes last, so an error such as a non-numeric

@@ -90,7 +90,7 @@ Public Class MainForm
       ' becomes "1001@P". Text that already has "@", and empty or Nothing input, are returned
       ' unchanged.
       If Not String.IsNullOrEmpty(SipUri) AndAlso SipUri.Contains("@") = False Then
-         SipUri = SipUri & "@" & My.Settings.Default.SIPProxy
+         SipUri = SipUri & "@" & My.Settings.SIPProxy
       End If
 
       Return SipUri
@@ -303,30 +303,30 @@ Public Class MainForm
             AxSIPClientCtl.MaxPhoneLines = 8
 
             ' Enable DNS SRV lookup
-            AxSIPClientCtl.DnsSrvEnabled = My.Settings.Default.EnableDnsSrv
+            AxSIPClientCtl.DnsSrvEnabled = My.Settings.EnableDnsSrv
 
             ' Use ports set in Options dialog box
             Dim ListenPort As Integer = 5060
             ' An empty setting keeps 5060. Non-numeric text makes Convert.ToInt32 throw before
             ' Initialize runs, and the error is reported below.
-            If (My.Settings.Default.ListenPort.Length > 0) Then
-               ListenPort = Convert.ToInt32(My.Settings.Default.ListenPort)
+            If (My.Settings.ListenPort.Length > 0) Then
+               ListenPort = Convert.ToInt32(My.Settings.ListenPort)
             End If
 
             ' Enable or disable logging
-            AxSIPClientCtl.LogEnabled = My.Settings.Default.EnableLogging
+            AxSIPClientCtl.LogEnabled = My.Settings.EnableLogging
 
-            AxSIPClientCtl.UserID = My.Settings.Default.UserID
-            AxSIPClientCtl.LoginID = My.Settings.Default.LoginID
-            AxSIPClientCtl.Password = My.Settings.Default.Password
-            AxSIPClientCtl.RegistrationProxy = My.Settings.Default.SIPProxy
-            AxSIPClientCtl.DisplayName = My.Settings.Default.DisplayName
-            AxSIPClientCtl.OutboundProxy = My.Settings.Default.OutboundProxy
-            AxSIPClientCtl.Realm = My.Settings.Default.Realm
+            AxSIPClientCtl.UserID = My.Settings.UserID
+            AxSIPClientCtl.LoginID = My.Settings.LoginID
+            AxSIPClientCtl.Password = My.Settings.Password
+            AxSIPClientCtl.RegistrationProxy = My.Settings.SIPProxy
+            AxSIPClientCtl.DisplayName = My.Settings.DisplayName
+            AxSIPClientCtl.OutboundProxy = My.Settings.OutboundProxy
+            AxSIPClientCtl.Realm = My.Settings.Realm
 
             ' TransportType 0 listens on UDP; any other value listens on TCP. The unused transport
             ' gets -1, so only one of them takes ListenPort.
-            If My.Settings.Default.TransportType = 0 Then
+            If My.Settings.TransportType = 0 Then
                AxSIPClientCtl.UDPPort = ListenPort
                AxSIPClientCtl.TCPPort = -1
             Else
@@ -334,7 +334,7 @@ Public Class MainForm
                AxSIPClientCtl.TCPPort = ListenPort
             End If
 
-            AxSIPClientCtl.Initialize(My.Settings.Default.ListenIP)
+            AxSIPClientCtl.Initialize(My.Settings.ListenIP)
 
             ' Clear phone lines
             LvIncomingCalls.Items.Clear()
@@ -408,12 +408,12 @@ Public Class MainForm
             ' Device indexes saved at shutdown override the device the control reports; a negative
             ' value means nothing was saved. An index beyond the current device list, such as after
             ' a device was removed, keeps the device the control reports.
-            If My.Settings.Default.SpeakerDevice >= 0 AndAlso My.Settings.Default.SpeakerDevice < CbSpeakerDevice.Items.Count Then
-               CbSpeakerDevice.SelectedIndex = My.Settings.Default.SpeakerDevice
+            If My.Settings.SpeakerDevice >= 0 AndAlso My.Settings.SpeakerDevice < CbSpeakerDevice.Items.Count Then
+               CbSpeakerDevice.SelectedIndex = My.Settings.SpeakerDevice
             End If
 
-            If My.Settings.Default.MicrophoneDevice >= 0 AndAlso My.Settings.Default.MicrophoneDevice < CbMicrophoneDevice.Items.Count Then
-               CbMicrophoneDevice.SelectedIndex = My.Settings.Default.MicrophoneDevice
+            If My.Settings.MicrophoneDevice >= 0 AndAlso My.Settings.MicrophoneDevice < CbMicrophoneDevice.Items.Count Then
+               CbMicrophoneDevice.SelectedIndex = My.Settings.MicrophoneDevice
             End If
 
             ' Apply NAT settings
@@ -425,7 +425,7 @@ Public Class MainForm
             ' Apply audio settings
             AudioSettingsForm.ApplySettings(Me)
 
-            If My.Settings.Default.AutoRegister Then
+            If My.Settings.AutoRegister Then
                AxSIPClientCtl.Register()
                SetStatus("Registering...")
             Else
@@ -445,8 +445,8 @@ Public Class MainForm
          If AxSIPClientCtl.IsInitialized Then
             ' The indexes are read before Shutdown and Items.Clear below, because clearing the
             ' combo boxes resets SelectedIndex to -1.
-            My.Settings.Default.SpeakerDevice = CbSpeakerDevice.SelectedIndex
-            My.Settings.Default.MicrophoneDevice = CbMicrophoneDevice.SelectedIndex
+            My.Settings.SpeakerDevice = CbSpeakerDevice.SelectedIndex
+            My.Settings.MicrophoneDevice = CbMicrophoneDevice.SelectedIndex
 
             AxSIPClientCtl.Shutdown()
             LvIncomingCalls.Items.Clear()
@@ -510,7 +510,7 @@ Public Class MainForm
    Public Sub RegisterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
       Try
          AxSIPClientCtl.Register()
-         SetStatus("Registering...", My.Settings.Default.SIPProxy)
+         SetStatus("Registering...", My.Settings.SIPProxy)
       Catch ex As Exception
          ReportError(ex)
       End Try
@@ -522,7 +522,7 @@ Public Class MainForm
    Public Sub UnregisterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
       Try
          AxSIPClientCtl.UnRegister()
-         SetStatus("Un-registering...", My.Settings.Default.SIPProxy)
+         SetStatus("Un-registering...", My.Settings.SIPProxy)
       Catch ex As Exception
          ReportError(ex)
       End Try
@@ -537,7 +537,7 @@ Public Class MainForm
    Public Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
       Try
          ' Proxy settings are not set when application is opened first time
-         Dim showSignUpForm As Boolean = (String.IsNullOrEmpty(My.Settings.Default.LoginID) OrElse String.IsNullOrEmpty(My.Settings.Default.SIPProxy))
+         Dim showSignUpForm As Boolean = (String.IsNullOrEmpty(My.Settings.LoginID) OrElse String.IsNullOrEmpty(My.Settings.SIPProxy))
          If showSignUpForm = True Then
             Dim dlg As New AccountSettingsForm(Me)
             dlg.ShowInTaskbar = True
@@ -546,9 +546,9 @@ Public Class MainForm
 
          UpdateControls()
 
-         TbSipUri.Text = My.Settings.Default.SipUri
-         TbPlayFile.Text = My.Settings.Default.PlayFile
-         TbRecordFile.Text = My.Settings.Default.RecordFile
+         TbSipUri.Text = My.Settings.SipUri
+         TbPlayFile.Text = My.Settings.PlayFile
+         TbRecordFile.Text = My.Settings.RecordFile
       Catch ex As Exception
       End Try
    End Sub
@@ -558,12 +558,12 @@ Public Class MainForm
    ''' </summary>
    Public Sub MainForm_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
       Try
-         My.Settings.Default.SipUri = TbSipUri.Text
-         My.Settings.Default.PlayFile = TbPlayFile.Text
-         My.Settings.Default.RecordFile = TbRecordFile.Text
+         My.Settings.SipUri = TbSipUri.Text
+         My.Settings.PlayFile = TbPlayFile.Text
+         My.Settings.RecordFile = TbRecordFile.Text
          ' Save also writes SpeakerDevice and MicrophoneDevice, but only Shutdown updates them.
          ' Closing without a shutdown keeps the previously saved indexes.
-         My.Settings.Default.Save()
+         My.Settings.Save()
       Catch ex As Exception
       End Try
    End Sub
@@ -1055,42 +1055,42 @@ Public Class MainForm
    ''' Registration was successful
    ''' </summary>
    Public Sub AxSIPClientCtl_OnRegistrationSuccess(ByVal sender As System.Object, ByVal e As System.EventArgs)
-      SetStatus("Successfully registered", My.Settings.Default.SIPProxy)
+      SetStatus("Successfully registered", My.Settings.SIPProxy)
    End Sub
 
    ''' <summary>
    ''' Reregistration occured
    ''' </summary>
    Public Sub AxSIPClientCtl_OnReregistration(ByVal sender As System.Object, ByVal e As AxSIPActiveXLib._ISIPClientCtlEvents_OnReregistrationEvent)
-      SetStatus("Successfully re-registered", My.Settings.Default.SIPProxy)
+      SetStatus("Successfully re-registered", My.Settings.SIPProxy)
    End Sub
 
    ''' <summary>
    ''' Unregistration was successful
    ''' </summary>
    Public Sub AxSIPClientCtl_OnUnregistration(ByVal sender As System.Object, ByVal e As System.EventArgs)
-      SetStatus("Successfully un-registered", My.Settings.Default.SIPProxy)
+      SetStatus("Successfully un-registered", My.Settings.SIPProxy)
    End Sub
 
    ''' <summary>
    ''' Registration failed
    ''' </summary>
    Public Sub AxSIPClientCtl_OnRegistrationFailure(ByVal sender As System.Object, ByVal e As System.EventArgs)
-      SetStatus("Failed to register: " + AxSIPClientCtl.RegistrationResponseCode.ToString() + ": " + AxSIPClientCtl.RegistrationResponseText, My.Settings.Default.SIPProxy)
+      SetStatus("Failed to register: " + AxSIPClientCtl.RegistrationResponseCode.ToString() + ": " + AxSIPClientCtl.RegistrationResponseText, My.Settings.SIPProxy)
    End Sub
 
    ''' <summary>
    ''' Stun success
    ''' </summary>
    Public Sub AxSIPClientCtl_OnStunSuccess(ByVal sender As System.Object, ByVal e As System.EventArgs)
-      SetStatus("STUN binding has been obtained successfully", My.Settings.Default.NatServer)
+      SetStatus("STUN binding has been obtained successfully", My.Settings.NatServer)
    End Sub
 
    ''' <summary>
    ''' Stun failure
    ''' </summary>
    Public Sub AxSIPClientCtl_OnStunFailure(ByVal sender As System.Object, ByVal e As System.EventArgs)
-      SetStatus("Failed to obtain STUN binding", My.Settings.Default.NatServer)
+      SetStatus("Failed to obtain STUN binding", My.Settings.NatServer)
    End Sub
 
    ''' <summary>
